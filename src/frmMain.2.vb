@@ -12,8 +12,8 @@ Partial Public Class frmMain
     Dim iLogListHeight As Integer = 20
 
 #Region " Global Vars "
-    Dim objSnatchedFilesColumnSorter As ListViewColumnSorter
-    Dim objExistingFilesColumnSorter As ListViewColumnSorter
+    Dim objSnatchedFilesColumnSorter As ListViewItemComparer
+    Dim objExistingFilesColumnSorter As ListViewItemComparer
     Dim bColumnSizeChange As Boolean = False
     Dim lstSortCollections As Hashtable 'used to speed up sorting
     Dim iGlobalErrorCount As Integer

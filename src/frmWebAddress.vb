@@ -1,0 +1,3 @@
+Public Class frmWebAddress
+
+End Class
