@@ -5,7 +5,7 @@ Public Class frmAddFileType
     ''' </summary>
     Public iSelectedItemIndex As Integer = -1
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
-        Dispose(True)
+        Close()
     End Sub
     Private Sub btnAddFileType_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAddFileType.Click
         ' InStr gives 0 when "*." is absent, so the And yields 0 (False). Otherwise it yields the
@@ -26,11 +26,11 @@ Public Class frmAddFileType
                 fMain.lstFileTypes.Items.Add(objListView1ItemTmp) 'add mode
             End If
         Else
-            ' The dialog is disposed after invalid input too, so the entry has to be made again.
+            ' The dialog is closed after invalid input too, so the entry has to be made again.
             MSGLOG("Extentions string is not valid!", True)
         End If
         'close form
-        Dispose(True)
+        Close()
     End Sub
     Private Sub lstFileTypeIcons_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles lstFileTypeIcons.SelectedIndexChanged
         If lstFileTypeIcons.SelectedItems.Count > 0 Then
