@@ -478,7 +478,9 @@ Partial Public Class frmMain
 		If Not WebBrowser.Document Is Nothing Then
 			Dim d As mshtml.HTMLDocumentClass = WebBrowser.Document
 			Dim s As String = d.body.innerHTML
-			DrillText(s, PHPs(UBound(PHPs) - 1).Layer, d.url)
+			' tmrPHPs_Tick shrank the queue when it navigated, so the page that completed now
+			' stands at UBound.
+			DrillText(s, PHPs(UBound(PHPs)).Layer, d.url)
 		End If
 	End Sub
 

@@ -15,6 +15,14 @@ Module mBrain
     Private Const MAXLOGHTMLSLENTH As Integer = 5000
 
     ''' <summary>
+    ''' Runs control work on the UI thread. Under Mono's X11 driver a worker thread that scrolls or
+    ''' repaints a control can deadlock with the UI thread.
+    ''' </summary>
+    Public Sub OnUIThread(ByVal work As Action)
+        If fMain.InvokeRequired Then fMain.Invoke(work) Else work()
+    End Sub
+
+    ''' <summary>
     ''' Downloads the root page, runs each checked search method over it, then drills every
     ''' collected HTML page. Files go to lstSnatchedFiles through AddItem and pages go to lstHTMLs
     ''' through AddHTMLLink.
@@ -25,7 +33,7 @@ Module mBrain
 
         Try
 
-            fMain.btnStopDownloading.Enabled = True
+            OnUIThread(Sub() fMain.btnStopDownloading.Enabled = True)
             LockForm()
             Dim b(999) As Byte, z As Integer
             Dim path As String
@@ -319,24 +327,30 @@ Module mBrain
                     ' DrillMore returns False only when the layer count runs out or the link is
                     ' empty or holds ";". A failed download is logged and returns True, so its row
                     ' still turns green.
-                    If DrillMore(y.Text, fMain.txtDrillingLayers.Text) = False Then
-                        y.ForeColor = Color.Red
-                    Else
-                        y.ForeColor = Color.Green
-                    End If
-                    y.BackColor = Color.LightGray
-                    fMain.lstHTMLs.EnsureVisible(y.Index)
+                    Dim bDrilled As Boolean = DrillMore(y.Text, fMain.txtDrillingLayers.Text)
+                    OnUIThread(Sub()
+                                   If bDrilled = False Then
+                                       y.ForeColor = Color.Red
+                                   Else
+                                       y.ForeColor = Color.Green
+                                   End If
+                                   y.BackColor = Color.LightGray
+                                   fMain.lstHTMLs.EnsureVisible(y.Index)
+                               End Sub)
                     iHTMLsIndex += 1
                 End If
             Next y
             MSGLOG("Drilling HTMLs leftovers...")
             If iHTMLsIndex < fMain.lstHTMLs.Items.Count Then
                 While iHTMLsIndex < fMain.lstHTMLs.Items.Count - 1
-                    If DrillMore(fMain.lstHTMLs.Items(iHTMLsIndex).Text, fMain.txtDrillingLayers.Text) = False Then
-                        y.ForeColor = Color.Red
-                    Else
-                        y.ForeColor = Color.Green
-                    End If
+                    Dim bDrilled As Boolean = DrillMore(fMain.lstHTMLs.Items(iHTMLsIndex).Text, fMain.txtDrillingLayers.Text)
+                    OnUIThread(Sub()
+                                   If bDrilled = False Then
+                                       y.ForeColor = Color.Red
+                                   Else
+                                       y.ForeColor = Color.Green
+                                   End If
+                               End Sub)
                     iHTMLsIndex += 1
                 End While
             End If
@@ -346,9 +360,11 @@ Module mBrain
             ' set instead.
             If fMain.tmrPHPs.Enabled = False Or PHPs.Length <= 1 Then
                 UnLockForm()
-                fMain.lstSnatchedFiles.Refresh()
-                fMain.btnStopDownloading.Enabled = False
-                fMain.btnDownload.Enabled = True
+                OnUIThread(Sub()
+                               fMain.lstSnatchedFiles.Refresh()
+                               fMain.btnStopDownloading.Enabled = False
+                               fMain.btnDownload.Enabled = True
+                           End Sub)
                 MSGLOG("Drilling done!")
             Else
                 bWaitingForTimer = True
@@ -356,13 +372,20 @@ Module mBrain
 
         Catch ex As Exception
             iErrors += 1
-            fMain.lstHTMLs.Items(iHTMLsIndex).ForeColor = Color.Red
-            fMain.lstHTMLs.Items(iHTMLsIndex).BackColor = Color.LightGray
+            ' A root page that fails leaves the HTMLs list empty, so there is no row to colour.
+            OnUIThread(Sub()
+                           If iHTMLsIndex < fMain.lstHTMLs.Items.Count Then
+                               fMain.lstHTMLs.Items(iHTMLsIndex).ForeColor = Color.Red
+                               fMain.lstHTMLs.Items(iHTMLsIndex).BackColor = Color.LightGray
+                           End If
+                       End Sub)
             If fMain.tmrPHPs.Enabled = False Or PHPs.Length <= 1 Then
                 UnLockForm()
-                fMain.lstSnatchedFiles.Refresh()
-                fMain.btnStopDownloading.Enabled = False
-                fMain.btnDownload.Enabled = True
+                OnUIThread(Sub()
+                               fMain.lstSnatchedFiles.Refresh()
+                               fMain.btnStopDownloading.Enabled = False
+                               fMain.btnDownload.Enabled = True
+                           End Sub)
                 MSGLOG("[Root layer] Error while drilling! - " & ex.Message)
             Else
                 bWaitingForTimer = True
@@ -409,7 +432,8 @@ Module mBrain
                 PHPs(UBound(PHPs)).Layer = iLayer
                 PHPs(UBound(PHPs)).Link = sHTMLLink
                 ReDim Preserve PHPs(UBound(PHPs) + 1)
-                fMain.tmrPHPs.Enabled = True
+                ' A timer runs on the thread that starts it, so the UI thread starts this one.
+                OnUIThread(Sub() fMain.tmrPHPs.Enabled = True)
                 Return True
             End If
             sRootWebAddress = sHTMLLink.Substring(0, InStrRev(sHTMLLink, "/"))
@@ -658,12 +682,15 @@ Module mBrain
 
             For Each y In fMain.lstHTMLs.Items
                 If y.Text = "" Then
-                    If DrillMore(y.Text, iLayer) = False Then
-                        y.ForeColor = Color.Red
-                    Else
-                        y.ForeColor = Color.Green
-                    End If
-                    y.BackColor = Color.LightGray
+                    Dim bDrilled As Boolean = DrillMore(y.Text, iLayer)
+                    OnUIThread(Sub()
+                                   If bDrilled = False Then
+                                       y.ForeColor = Color.Red
+                                   Else
+                                       y.ForeColor = Color.Green
+                                   End If
+                                   y.BackColor = Color.LightGray
+                               End Sub)
                     iHTMLsIndex += 1
                 End If
             Next y
@@ -983,6 +1010,7 @@ Module mBrain
 
     End Sub
     Public Sub UpdateItemImageIndex(ByVal iItemIndex As Integer, ByVal iImageIndex As Integer, Optional ByVal bItemChecked As Boolean = True, Optional ByVal sLocalFilename As String = "")
+        If fMain.InvokeRequired Then OnUIThread(Sub() UpdateItemImageIndex(iItemIndex, iImageIndex, bItemChecked, sLocalFilename)) : Exit Sub
         fMain.lstSnatchedFiles.Items(iItemIndex).ImageIndex = iImageIndex
         fMain.lstSnatchedFiles.Items(iItemIndex).Checked = bItemChecked
         ' Icon index 1 marks a saved file, and only then is its local path written to column 4;
@@ -990,6 +1018,7 @@ Module mBrain
         If iImageIndex = 1 Then fMain.lstSnatchedFiles.Items(iItemIndex).SubItems(4).Text = sLocalFilename
     End Sub
     Public Sub UpdateItemDownload(ByVal iItemIndex As Integer, ByVal sDownload As String, ByVal sSpeed As String)
+        If fMain.InvokeRequired Then OnUIThread(Sub() UpdateItemDownload(iItemIndex, sDownload, sSpeed)) : Exit Sub
         ' Rows already marked "Finished", or with "Skipped" or "Error" in their status, are final,
         ' so a late progress update cannot overwrite them.
         If fMain.lstSnatchedFiles.Items(iItemIndex).SubItems(1).Text <> "Finished" And InStr(fMain.lstSnatchedFiles.Items(iItemIndex).SubItems(1).Text, "Skipped") = 0 And InStr(fMain.lstSnatchedFiles.Items(iItemIndex).SubItems(1).Text, "Error") = 0 Then
@@ -1002,6 +1031,7 @@ Module mBrain
     End Sub
 
     Public Sub MSGLOG(ByVal sMessages As String, Optional ByVal bBeep As Boolean = False)
+        If fMain.InvokeRequired Then OnUIThread(Sub() MSGLOG(sMessages, bBeep)) : Exit Sub
 
         Dim m As New Threading.Mutex
         m.WaitOne()
@@ -1043,6 +1073,7 @@ Module mBrain
     ''' Disables every input that could change a drill or download while one runs.
     ''' </summary>
     Public Sub LockForm()
+        If fMain.InvokeRequired Then OnUIThread(AddressOf LockForm) : Exit Sub
 
         With fMain
             .Cursor = Cursors.WaitCursor
@@ -1078,6 +1109,7 @@ Module mBrain
     ''' file, the info timer stops, the progress bars are rebuilt empty and the tracker is dropped.
     ''' </summary>
     Public Sub UnLockForm()
+        If fMain.InvokeRequired Then OnUIThread(AddressOf UnLockForm) : Exit Sub
 
         With fMain
             .Cursor = Cursors.Default
@@ -1143,6 +1175,7 @@ Module mBrain
     ''' lists, under HKEY_LOCAL_MACHINE\SOFTWARE\JALRENIA\Snootch.
     ''' </summary>
     Public Sub SaveSettingsThread()
+        If fMain.InvokeRequired Then OnUIThread(AddressOf SaveSettingsThread) : Exit Sub
 
         Try
             Dim reg As Microsoft.Win32.RegistryKey
@@ -1299,6 +1332,12 @@ Module mBrain
         Dim a, b As Integer
         Dim reg, regLoad As Microsoft.Win32.RegistryKey
         Dim sActiveMethods As String, Temp() As String
+
+        ' This starts while the main window opens, and the window's handle is needed to reach it.
+        Do Until fMain.IsHandleCreated
+            Threading.Thread.Sleep(10)
+        Loop
+        If fMain.InvokeRequired Then OnUIThread(AddressOf LoadSettings) : Exit Sub
 
         Try
 
@@ -1533,6 +1572,7 @@ Module mBrain
 
     End Function
     Public Sub AddHTMLLink(ByVal sLink As String)
+        If fMain.InvokeRequired Then OnUIThread(Sub() AddHTMLLink(sLink)) : Exit Sub
 
         Try
 
@@ -1567,6 +1607,7 @@ Module mBrain
 
     End Function
     Public Sub AddItem(ByVal sLine As String, ByVal sFullLink As String)
+        If fMain.InvokeRequired Then OnUIThread(Sub() AddItem(sLine, sFullLink)) : Exit Sub
 
         ' Quotes are stripped first because Method II keeps the closing quote in the text it
         ' matches.

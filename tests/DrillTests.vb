@@ -1,0 +1,82 @@
+Public Class DrillTests
+    Implements IDisposable
+
+    Private ReadOnly site As New TestSite
+
+    Public Sub New()
+        Program.Start()
+        UI(Sub()
+               fMain.lstSnatchedFiles.Items.Clear()
+               fMain.lstFileTypes.Items.Clear()
+               Dim types As New ListViewItem("*.zip,*.jpg")
+               types.SubItems.Add("Test files")
+               types.Checked = True
+               fMain.lstFileTypes.Items.Add(types)
+               For Each method As CheckBox In {fMain.chkMethod1, fMain.chkMethod2, fMain.chkMethod3, fMain.chkMethod4, fMain.chkMethod5, fMain.chkStatistics, fMain.chkPHPs}
+                   method.Checked = True
+               Next
+               fMain.txtDrillingLayers.Text = "2"
+           End Sub)
+        ClearLog()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        site.Dispose()
+    End Sub
+
+    Private Function Drill(ByVal sAddress As String) As String()
+        UI(Sub() fMain.cmbWebAdress.Text = sAddress)
+        Finish(Click(fMain.btnDigIn))
+        WaitFor(Function() LogText.Contains("Drilling done!") OrElse LogText.Contains("Error while drilling!"))
+        WaitFor(Function() UI(Function() fMain.btnDigIn.Enabled))
+        Return UI(Function() fMain.lstSnatchedFiles.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).OrderBy(Function(t) t).ToArray())
+    End Function
+
+    <Fact>
+    Public Sub DrillFindsFilesByEachMethodOnTwoLayers()
+        site.Add("/index.html", "<html><body><p>""http://127.0.0.1/m1.zip""</p>" &
+                 "<a href=""http://127.0.0.1/second.html"">next</a> <a href=""m2.zip"">two</a>" &
+                 "<a href=""javascript:openwindownew(""m3.zip"", 1)"">three</a>" &
+                 "<meta content=""5; url=m4.zip""><img src=""m5.jpg""></body></html>")
+        site.Add("/second.html", "<html><body><img src=""s1.jpg""></body></html>")
+
+        Dim files As String() = Drill("http://127.0.0.1/index.html")
+
+        Assert.Equal({"http://127.0.0.1/m1.zip", "http://127.0.0.1/m2.zip", "http://127.0.0.1/m3.zip",
+                      "http://127.0.0.1/m4.zip", "http://127.0.0.1/m5.jpg", "http://127.0.0.1/s1.jpg"}, files)
+        Assert.Equal({"http://127.0.0.1/second.html"}, UI(Function() fMain.lstHTMLs.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToArray()))
+        Assert.Equal(Color.Green, UI(Function() fMain.lstHTMLs.Items(0).ForeColor))
+        Assert.Equal({2, 2, 1, 1, 2, 0, 0}, UI(Function() cDrillingStat.iMethodsHits))
+        Assert.Contains(UI(Function() fMain.cmbWebAdress.Items.Cast(Of String).ToArray()), Function(sItem) sItem.StartsWith("http://127.0.0.1/index.html [Last accessed: "))
+    End Sub
+
+    <Fact>
+    Public Sub PhpPageIsDrilledThroughTheBrowser()
+        site.Add("/index.html", "<html><body><a href=""/page.php"" title=""p"">php</a></body></html>")
+        site.Add("/page.php", "<html><head><title>t</title></head><body><a href=""p1.zip"">one</a></body></html>")
+
+        Drill("http://127.0.0.1/index.html")
+
+        WaitFor(Function() UI(Function() fMain.lstSnatchedFiles.Items.Cast(Of ListViewItem).Any(Function(i) i.Text = "http://127.0.0.1/p1.zip")))
+        Assert.Contains("[TextDrill] - Drilling http://127.0.0.1/page.php...", LogText)
+        Assert.True(UI(Function() cDrillingStat.iMethodsHits(5)) > 0)
+    End Sub
+
+    <Fact>
+    Public Sub NoCheckedFileTypeIsRefused()
+        UI(Sub() fMain.lstFileTypes.Items(0).Checked = False)
+
+        Finish(Click(fMain.btnDigIn))
+
+        Assert.Contains("No file types selected!", LogText)
+        Assert.Equal(2, UI(Function() fMain.tabctrlSettings.SelectedIndex))
+    End Sub
+
+    <Fact>
+    Public Sub FailedRootAddressIsLoggedAndUnlocksTheForm()
+        Drill("http://127.0.0.1/missing.html")
+
+        Assert.Contains("[Root layer] Error while drilling! - ", LogText)
+        Assert.True(UI(Function() fMain.lstFileTypes.Enabled AndAlso Not fMain.btnStopDownloading.Enabled))
+    End Sub
+End Class
