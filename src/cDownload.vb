@@ -47,10 +47,10 @@ Public Class cDownload
             If File.Exists(DownloadPath + "\" + filename) Then
                 If iOverwrite = 2 Then
                     If InStrRev(filename, ".") Then
-                        ' Inserts the time, without colons, after the first dot. At 10:15:30,
+                        ' Inserts the time, without colons, before the extension. At 10:15:30,
                         ' d.htm becomes d.101530.htm, although the exact time text depends on the
                         ' culture.
-                        filename = filename.Substring(0, InStrRev(filename, ".")) + Now.ToLongTimeString.Replace(":", "") & filename.Substring(InStr(filename, ".") - 1)
+                        filename = filename.Substring(0, InStrRev(filename, ".")) + Now.ToLongTimeString.Replace(":", "") & filename.Substring(InStrRev(filename, ".") - 1)
                     Else
                         filename += Now.ToLongTimeString.Replace(":", "")
                     End If
@@ -65,7 +65,7 @@ Public Class cDownload
                     mBrain.UpdateItemImageIndex(ItemIndex, 2, False, "")
                     mBrain.UpdateItemDownload(ItemIndex, "Skipped, file alreaady exists!", "")
                     mBrain.UpdateThread(Index, False)
-                    fMain.lstSnatchedFiles.Items.Item(ItemIndex).SubItems.Item(4).Text = DownloadPath + "\" + filename
+                    OnUIThread(Sub() fMain.lstSnatchedFiles.Items.Item(ItemIndex).SubItems.Item(4).Text = DownloadPath + "\" + filename)
                     'Add 1 to number of files found
                     iFilesFound += 1
                     Exit Sub

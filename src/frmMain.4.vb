@@ -170,6 +170,77 @@ Partial Public Class frmMain
 		End Try
 	End Sub
 
+	''' <summary>
+	''' Starts the next waiting row in each free slot, shows the running downloads' progress, and ends
+	''' the downloads once no row waits and no slot is busy.
+	''' </summary>
+	Private Sub tmrDownloads_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles tmrDownloads.Tick
+		Dim i As Integer
+		Dim lvItemFile As ListViewItem
+		Dim iThreads As Integer = CInt(txtDownloadingThreads.Text)
+		Dim iWaiting As Integer = 0
+		Dim iBusy As Integer = 0
+		Dim dSpeed As Double = 0
+
+		For Each lvItemFile In lstSnatchedFiles.CheckedItems
+			If lvItemFile.SubItems(1).Text = "Waiting..." And Not IsDownloading(lvItemFile.Index) Then
+				' A free slot takes the row; otherwise it goes on waiting.
+				i = Array.IndexOf(bThreads, False)
+				If i >= 0 And i < iThreads Then
+					Downloads(i) = New cDownload
+					Downloads(i).Index = i
+					Downloads(i).ItemIndex = lvItemFile.Index
+					Downloads(i).Link = lvItemFile.Text
+					Downloads(i).Title = lvItemFile.Text
+					Downloads(i).DownloadPath = txtDownloadPath.Text
+					Downloads(i).iOverwrite = cmbExistingFiles.SelectedIndex
+					Downloads(i).T = New Thread(AddressOf Downloads(i).Download)
+					bThreads(i) = True
+					Downloads(i).T.Start()
+				Else
+					iWaiting += 1
+				End If
+			End If
+		Next lvItemFile
+
+		For i = 0 To iThreads - 1
+			If bThreads(i) And Not Downloads(i) Is Nothing Then
+				iBusy += 1
+				With Downloads(i)
+					If .FileSize > 0 Then
+						ProgressBars(i).Maximum = .FileSize
+						ProgressBars(i).Value = .Value
+					End If
+					' The timer ticks once a second, so the bytes read since the last tick are the
+					' speed in bytes per second.
+					dSpeed += .number - .Tempnumber
+					UpdateItemDownload(.ItemIndex, .Status, Format((.number - .Tempnumber) / 1024, "#,###,###,###0.00") & " KB/s")
+					.Tempnumber = .number
+				End With
+			End If
+		Next i
+
+		If Not trkTracker Is Nothing Then trkTracker.Value = dSpeed / 1024
+		stpanDownloadsInfo.Text = "Files: " & iFilesFound & " / " & (iFilesFound + iWaiting + iBusy)
+
+		If iWaiting = 0 And iBusy = 0 Then
+			tmrDownloads.Enabled = False
+			btnStopDownloading.Enabled = False
+			UnLockForm()
+			' Shrinking Downloads to UBound 0 lifts the check lock in lstSnatchedFiles_ItemCheck.
+			ReDim Downloads(0)
+			MSGLOG("Downloading done! - " & iFilesFound & " files", False)
+		End If
+	End Sub
+
+	Private Function IsDownloading(ByVal iItemIndex As Integer) As Boolean
+		Dim i As Integer
+		For i = 0 To UBound(bThreads)
+			If bThreads(i) AndAlso Not Downloads(i) Is Nothing AndAlso Downloads(i).ItemIndex = iItemIndex Then Return True
+		Next i
+		Return False
+	End Function
+
 	Private Sub lstSnatchedFiles_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles lstSnatchedFiles.DoubleClick
 		Clipboard.SetDataObject(lstSnatchedFiles.FocusedItem.Text)
 	End Sub
@@ -259,7 +330,7 @@ Partial Public Class frmMain
 	Public Sub btnStopDownloading_Click_1(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnStopDownloading.Click
 		Try
 			' A live T2 means a crawl is being stopped; otherwise the downloads are stopped.
-			If Not T2 Is Nothing Then
+			If Not T2 Is Nothing AndAlso T2.IsAlive Then
 				If T2.IsAlive Then
 					T2.Abort()
 				End If

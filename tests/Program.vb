@@ -92,6 +92,21 @@ Public Module Program
         Return sText
     End Function
 
+    ''' <summary>
+    ''' Types an answer into the open InputBox and presses OK.
+    ''' </summary>
+    Public Sub TypeAnswer(ByVal sText As String)
+        Dim box As Form = Nothing
+        WaitFor(Function()
+                    box = UI(Function() Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.GetType Is GetType(Form) AndAlso f.Visible AndAlso f.Controls.OfType(Of TextBox).Any()))
+                    Return box IsNot Nothing
+                End Function)
+        UI(Sub()
+               box.Controls.OfType(Of TextBox).First().Text = sText
+               box.DialogResult = DialogResult.OK
+           End Sub)
+    End Sub
+
     Public Function LogText() As String
         Return UI(Function() String.Join(vbLf, fMain.lstLog.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(1).Text)))
     End Function
