@@ -564,7 +564,8 @@ Partial Public Class frmMain
 	Private Sub conmnuitmRemoveFinished_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles conmnuitmRemoveFinished.Click, conmnuitmSLRemoveFinished.Click
 		Dim fileitem As ListViewItem
 		Dim n As Integer = 0
-		For Each fileitem In lstSnatchedFiles.Items
+		' Walks a copy, since under Mono the list skips the item after one removed while walked.
+		For Each fileitem In New ArrayList(lstSnatchedFiles.Items)
 			' An item counts as finished if it has icon 2, has the status "Finished", or has a
 			' status containing "Skipped".
 			If fileitem.ImageIndex = 2 Or fileitem.SubItems(1).Text = "Finished" Or InStr(fileitem.SubItems(1).Text, "Skipped") Then
@@ -578,7 +579,7 @@ Partial Public Class frmMain
 	Private Sub conmnuitmRemoveErrors_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles conmnuitmRemoveErrors.Click, conmnuitmSLRemoveErrors.Click
 		Dim fileitem As ListViewItem
 		Dim n As Integer = 0
-		For Each fileitem In lstSnatchedFiles.Items
+		For Each fileitem In New ArrayList(lstSnatchedFiles.Items)
 			' An item counts as bad if it has icon 3 or a status containing "Error".
 			If fileitem.ImageIndex = 3 Or InStr(fileitem.SubItems(1).Text, "Error") Then
 				fileitem.Remove()

@@ -85,7 +85,9 @@ Partial Public Class frmMain
             ' The count in the prompt comes from the first pass. Answering No ends the handler
             ' without a message.
             If MsgBox("Are you sure you want to remove " & iItemsFound & " items from the list?", vbYesNo, "Remove items by string") = vbYes Then
-                For Each li In lstSnatchedFiles.Items
+                ' Walks a copy, since under Mono the list skips the item after one removed while
+                ' walked.
+                For Each li In New ArrayList(lstSnatchedFiles.Items)
                     If InStr(li.Text, sUserEntry) Then
                         li.Remove()
                     End If

@@ -1495,34 +1495,41 @@ Module mBrain
             Dim iReturnedErrors, z, iAllFiles As Integer, y As ListViewItem, bRemoveDeadLinks As Boolean
 
             z = 0 : iReturnedErrors = 0 : iAllFiles = fMain.lstSnatchedFiles.Items.Count
-            If MsgBox("Would you like to remove dead links?", MsgBoxStyle.YesNo, "Remove dead links") = MsgBoxResult.Yes Then bRemoveDeadLinks = True Else bRemoveDeadLinks = False
-            fMain.picAnimation.Image = GetAnimation("Saving", "Removing bad links...")
+            OnUIThread(Sub()
+                           If MsgBox("Would you like to remove dead links?", MsgBoxStyle.YesNo, "Remove dead links") = MsgBoxResult.Yes Then bRemoveDeadLinks = True Else bRemoveDeadLinks = False
+                           fMain.picAnimation.Image = GetAnimation("Saving", "Removing bad links...")
 
-            fMain.btnStopDownloading.Enabled = True
+                           fMain.btnStopDownloading.Enabled = True
+                       End Sub)
             MSGLOG("Verifying links, please wait...")
             ProgressBars(0).Maximum = fMain.lstSnatchedFiles.Items.Count
             ProgressBars(0).Value = 0
-            For Each y In fMain.lstSnatchedFiles.Items
+            ' Walks a copy, since under Mono the list skips the item after one removed while walked.
+            For Each y In New ArrayList(fMain.lstSnatchedFiles.Items)
                 Dim itemRequest As Net.HttpWebRequest = Net.WebRequest.Create(y.Text)
                 ' Each link gets 2500 ms, so checking 100 dead links can take about four minutes.
                 itemRequest.Timeout = 2500
-                fMain.stpanDownloadsInfo.Text = "Files - " & z & " / " & iAllFiles
+                OnUIThread(Sub() fMain.stpanDownloadsInfo.Text = "Files - " & z & " / " & iAllFiles)
                 Try
                     Dim itemResponse As Net.HttpWebResponse = itemRequest.GetResponse()
 
                     ' A missing length (-1) or a zero length counts as a dead link, just as an
                     ' error response does; icon 2 marks a live link and icon 3 a dead one.
                     If itemResponse.ContentLength <= 0 Then
-                        If bRemoveDeadLinks Then y.Remove() Else y.ImageIndex = 3
+                        OnUIThread(Sub() If bRemoveDeadLinks Then y.Remove() Else y.ImageIndex = 3)
                         iReturnedErrors += 1
                     Else
-                        y.ImageIndex = 2
-                        ' The size is bytes over 1024 with two decimals, so 1536 bytes shows as
-                        ' "1.50 kb".
-                        y.SubItems(3).Text = Format(itemResponse.ContentLength / 1024, "#,###,###,###0.00") & " kb"
+                        OnUIThread(Sub()
+                                       y.ImageIndex = 2
+                                       ' The size is bytes over 1024 with two decimals, so 1536
+                                       ' bytes shows as "1.50 kb".
+                                       y.SubItems(3).Text = Format(itemResponse.ContentLength / 1024, "#,###,###,###0.00") & " kb"
+                                   End Sub)
                     End If
+                    ' Each response holds one of the few connections to its server until it is closed.
+                    itemResponse.Close()
                 Catch ex As Exception
-                    If bRemoveDeadLinks Then y.Remove() Else y.ImageIndex = 3
+                    OnUIThread(Sub() If bRemoveDeadLinks Then y.Remove() Else y.ImageIndex = 3)
                     iReturnedErrors += 1
                 End Try
                 z += 1
