@@ -1728,7 +1728,8 @@ Module mBrain
         If MsgBox("Are you sure you want to exit Snootch?", MsgBoxStyle.YesNo, "Exit Snootch!") = MsgBoxResult.Yes Then
             ' Running downloads are stopped before the settings are saved.
             If fMain.btnStopDownloading.Enabled = True Then fMain.btnStopDownloading_Click_1(Nothing, Nothing)
-            SaveSettings()
+            ' The settings are saved before going on, since End stops every thread.
+            SaveSettingsThread()
             End
         End If
 

@@ -11,7 +11,7 @@ cd bin/Debug/net48
 rm -f results.xml
 MONO_REGISTRY_PATH=$(mktemp -d)
 export MONO_REGISTRY_PATH
-MONO_IOMAP=all xvfb-run -a -s "-screen 0 1280x1024x24" mono xunit.console.exe Snootch.Tests.dll -noappdomain -parallel none -xml results.xml "$@" || true
+MONO_IOMAP=all xvfb-run -a -s "-screen 0 1280x1024x24" mono xunit.console.exe Snootch.Tests.exe -noappdomain -parallel none -xml results.xml "$@" || true
 [ -f results.xml ] || { echo "no test report written"; exit 1; }
 passed=$(grep -o '<assembly [^>]*' results.xml | grep -o ' passed="[0-9]*"' | grep -o '[0-9]*')
 failed=$(grep -o '<assembly [^>]*' results.xml | grep -o ' failed="[0-9]*"' | grep -o '[0-9]*')
