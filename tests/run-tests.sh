@@ -6,6 +6,7 @@ set -e
 cd "$(dirname "$0")"
 dotnet build Snootch.Tests.vbproj -nologo -v q
 dotnet build ../stubs/explorer/explorer.vbproj -nologo -v q
+dotnet build ../stubs/sqlserver/SqlServer.vbproj -nologo -v q
 PATH="$(cd ../stubs/bin && pwd):$PATH"
 cd bin/Debug/net48
 rm -f results.xml
