@@ -1,7 +1,5 @@
 Public Class DownloadTests
-    Implements IDisposable
-
-    Private ReadOnly site As New TestSite
+    Inherits SiteTests
     Private ReadOnly sFolder As String = Path.Combine(Path.GetTempPath(), "snootch-downloads-" & Guid.NewGuid.ToString("N"))
 
     Public Sub New()
@@ -14,10 +12,6 @@ Public Class DownloadTests
                fMain.cmbExistingFiles.SelectedIndex = 0
            End Sub)
         ClearLog()
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        site.Dispose()
     End Sub
 
     Private Function Serve(ByVal sName As String, ByVal iSize As Integer) As Byte()

@@ -1,7 +1,5 @@
 Public Class DrillTests
-    Implements IDisposable
-
-    Private ReadOnly site As New TestSite
+    Inherits SiteTests
 
     Public Sub New()
         Program.Start()
@@ -18,10 +16,6 @@ Public Class DrillTests
                fMain.txtDrillingLayers.Text = "2"
            End Sub)
         ClearLog()
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        site.Dispose()
     End Sub
 
     Private Function Drill(ByVal sAddress As String) As String()

@@ -1,9 +1,7 @@
 Imports System.Reflection
 
 Public Class ListTests
-    Implements IDisposable
-
-    Private ReadOnly site As New TestSite
+    Inherits SiteTests
 
     Public Sub New()
         Program.Start()
@@ -13,10 +11,6 @@ Public Class ListTests
                fMain.lstSnatchedFiles.Sorting = SortOrder.None
            End Sub)
         ClearLog()
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        site.Dispose()
     End Sub
 
     Private Sub AddRows(ByVal ParamArray names As String())

@@ -57,3 +57,16 @@ Public Class TestSite
         listener.Close()
     End Sub
 End Class
+
+''' <summary>
+''' Tests that serve their pages from a site of their own.
+''' </summary>
+Public MustInherit Class SiteTests
+    Implements IDisposable
+
+    Protected ReadOnly site As New TestSite
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        site.Dispose()
+    End Sub
+End Class
