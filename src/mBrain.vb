@@ -1333,8 +1333,9 @@ Module mBrain
         Dim reg, regLoad As Microsoft.Win32.RegistryKey
         Dim sActiveMethods As String, Temp() As String
 
-        ' This starts while the main window opens, and the window's handle is needed to reach it.
-        Do Until fMain.IsHandleCreated
+        ' This starts while the main window opens. It waits until the window has loaded, since Mono
+        ' scales the window's size as it loads, after its handle exists.
+        Do Until fMain.IsHandleCreated AndAlso Application.OpenForms.Count > 0
             Threading.Thread.Sleep(10)
         Loop
         If fMain.InvokeRequired Then OnUIThread(AddressOf LoadSettings) : Exit Sub

@@ -10,6 +10,7 @@ Public Module SecondStart
             UI(Sub()
                    fMain.txtDownloadPath.Text = "/tmp/snootch-saved"
                    fMain.txtDrillingLayers.Text = "3"
+                   fMain.Width = 900
                    fMain.chkMethod3.Checked = False
                    fMain.lstFileTypes.Items.Clear()
                    Dim types As New ListViewItem("*.mp3")
@@ -28,6 +29,7 @@ Public Module SecondStart
         Console.WriteLine(UI(Function() String.Join(vbLf, {
             "path=" & fMain.txtDownloadPath.Text,
             "layers=" & fMain.txtDrillingLayers.Text,
+            "width=" & fMain.Width,
             "methods=" & fMain.chkMethod1.Checked & fMain.chkMethod2.Checked & fMain.chkMethod3.Checked & fMain.chkMethod4.Checked & fMain.chkMethod5.Checked,
             "types=" & String.Join(";", fMain.lstFileTypes.Items.Cast(Of ListViewItem).Select(Function(i) i.Text & "|" & i.SubItems(1).Text & "|" & i.ImageIndex & "|" & i.Checked)),
             "addresses=" & String.Join(";", fMain.cmbWebAdress.Items.Cast(Of String)),
