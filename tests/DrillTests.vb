@@ -73,4 +73,19 @@ Public Class DrillTests
         Assert.Contains("[Root layer] Error while drilling! - ", LogText)
         Assert.True(UI(Function() fMain.lstFileTypes.Enabled AndAlso Not fMain.btnStopDownloading.Enabled))
     End Sub
+
+    <Fact>
+    Public Sub StopEndsADrill()
+        site.Pages("/slow.html") = New Byte(19999) {}
+        site.Delay = 500
+        UI(Sub() fMain.cmbWebAdress.Text = "http://127.0.0.1/slow.html")
+        Finish(Click(fMain.btnDigIn))
+        WaitFor(Function() LogText.Contains("[Root layer] Downloading http://127.0.0.1/slow.html..."))
+
+        Finish(Click(fMain.btnStopDownloading))
+
+        Assert.Contains("Operation terminated by user!", LogText)
+        Assert.True(UI(Function() fMain.btnDigIn.Enabled AndAlso Not fMain.btnStopDownloading.Enabled))
+        Assert.Null(T2)
+    End Sub
 End Class
