@@ -331,9 +331,7 @@ Partial Public Class frmMain
 		Try
 			' A live T2 means a crawl is being stopped; otherwise the downloads are stopped.
 			If Not T2 Is Nothing AndAlso T2.IsAlive Then
-				If T2.IsAlive Then
-					T2.Abort()
-				End If
+				T2.Abort()
 				T2 = Nothing
 
 				If Not T3 Is Nothing Then
