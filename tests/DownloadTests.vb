@@ -59,28 +59,27 @@ Public Class DownloadTests
         Dim sExisting As String = Path.Combine(sFolder, "127.0.0.1_x.zip")
         IO.File.WriteAllText(sExisting, "old")
 
-        Dim data As Byte() = Serve("x.zip", 3000)
-        UI(Sub() fMain.cmbExistingFiles.SelectedIndex = 1)
-        Assert.Equal({"Skipped, file alreaady exists!"}, Download())
+        Dim data As Byte() = Nothing
+        ' Each mode downloads the same file afresh into the folder that already holds it.
+        Dim downloadWith = Function(iMode As Integer) As String()
+                               UI(Sub()
+                                      fMain.lstSnatchedFiles.Items.Clear()
+                                      fMain.cmbExistingFiles.SelectedIndex = iMode
+                                  End Sub)
+                               data = Serve("x.zip", 3000)
+                               Return Download()
+                           End Function
+
+        Assert.Equal({"Skipped, file alreaady exists!"}, downloadWith(1))
         Assert.Equal("old", IO.File.ReadAllText(sExisting))
 
-        UI(Sub()
-               fMain.lstSnatchedFiles.Items.Clear()
-               fMain.cmbExistingFiles.SelectedIndex = 2
-           End Sub)
-        Serve("x.zip", 3000)
-        Assert.Equal({"Finished"}, Download())
+        Assert.Equal({"Finished"}, downloadWith(2))
         Dim renamed As String() = Directory.GetFiles(sFolder).Where(Function(f) f <> sExisting).ToArray()
         Assert.Single(renamed)
         Assert.Matches("127\.0\.0\.1_x\.\d+\.zip$", renamed(0))
         Assert.Equal(data, IO.File.ReadAllBytes(renamed(0)))
 
-        UI(Sub()
-               fMain.lstSnatchedFiles.Items.Clear()
-               fMain.cmbExistingFiles.SelectedIndex = 0
-           End Sub)
-        Serve("x.zip", 3000)
-        Assert.Equal({"Finished"}, Download())
+        Assert.Equal({"Finished"}, downloadWith(0))
         Assert.Equal(data, IO.File.ReadAllBytes(sExisting))
     End Sub
 
