@@ -8,6 +8,7 @@ Public Class EnhancedListViewTests
 
     Private ReadOnly server As Process
     Private ReadOnly connection As SqlConnection
+    Private host As Form
 
     Public Sub New()
         Program.Start()
@@ -38,12 +39,13 @@ Public Class EnhancedListViewTests
     Public Sub Dispose() Implements IDisposable.Dispose
         connection.Dispose()
         server.Kill()
+        If host IsNot Nothing Then UI(Sub() host.Close())
     End Sub
 
     Private Function Filled() As EnhancedListView
         Return UI(Function()
                       ' Sorting needs the list's window, so the list is shown on a form of its own.
-                      Dim host As New Form
+                      host = New Form
                       Dim list As New EnhancedListView
                       host.Controls.Add(list)
                       host.Show()

@@ -45,6 +45,8 @@ Public Class TestSite
             End If
             context.Response.ContentLength64 = body.Length
             For i As Integer = 0 To body.Length - 1 Step 1000
+                ' A slow answer ends with its site, so it does not hold a worker into the next test.
+                If Not listener.IsListening Then Exit For
                 context.Response.OutputStream.Write(body, i, Math.Min(1000, body.Length - i))
                 If Delay > 0 Then Thread.Sleep(Delay)
             Next
