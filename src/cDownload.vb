@@ -73,6 +73,8 @@ Public Class cDownload
             End If
             Dim Request As HttpWebRequest = DirectCast(HttpWebRequest.Create(Link), HttpWebRequest)
             Request.Timeout = iThreadsTimeOut
+            ' One server takes as many connections as there are download threads.
+            Request.ServicePoint.ConnectionLimit = UBound(bThreads)
             Dim Response As HttpWebResponse = DirectCast(Request.GetResponse, System.Net.HttpWebResponse)
             local = Request.GetResponse().GetResponseStream
             ' ContentLength is -1 when the server omits it. That case is treated as a failure,
@@ -141,7 +143,7 @@ Public Class cDownload
             End If
             ' An aborted thread reaches here with this message, and then the partial file is kept
             ' and T is left as it is.
-            If Not InStr(ex.Message, "Thread was being aborted") Then
+            If InStr(ex.Message, "Thread was being aborted") = 0 Then
                 ' Removes the file only when fewer bytes than ContentLength were counted.
                 If Value < FileSize Then
                     Dim PartialFileName As String = streamLocal.Name
@@ -159,6 +161,7 @@ Public Class cDownload
             If Not local Is Nothing Then
                 local.Close()
             End If
+            If Not streamLocal Is Nothing Then streamLocal.Close()
         End Try
     End Sub
 

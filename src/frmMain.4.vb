@@ -361,20 +361,7 @@ Partial Public Class frmMain
 			Else
 				tmrDownloads.Enabled = False
 
-				ReDim bThreads(1)
-
-				Dim i As Integer
-				' This pass stops before the last slot. The For Each below walks every slot,
-				' including the last.
-				For i = 0 To (UBound(Downloads) - 1)
-					If Not Downloads(i) Is Nothing Then
-						If Not Downloads(i).T Is Nothing Then
-							If Downloads(i).T.IsAlive Then
-								Downloads(i).T.Abort()
-							End If
-						End If
-					End If
-				Next i
+				ReDim bThreads(UBound(bThreads))
 
 				UnLockForm()
 

@@ -1305,7 +1305,8 @@ Module mBrain
                 regSave.SetValue("Max", trkInfo.iMax)
                 regSave.SetValue("Min", trkInfo.iMin)
 
-                UnLockForm()
+                ' Running downloads keep the form locked, their progress bars and the tracker.
+                If Not .tmrDownloads.Enabled Then UnLockForm()
                 .panSaving.Visible = False
             End With
 
@@ -1316,7 +1317,7 @@ Module mBrain
 
         Catch ex As Exception
             MSGLOG("Error while saving settings! - " & ex.Message)
-            UnLockForm()
+            If Not fMain.tmrDownloads.Enabled Then UnLockForm()
             fMain.panSaving.Visible = False
             T2 = Nothing
         End Try

@@ -24,27 +24,35 @@ Public Class DownloadTests
     End Function
 
     Private Function Download() As String()
-        Finish(Later(Sub() fMain.conmnuitmActionsDownload.PerformClick()))
+        StartDownload()
         WaitFor(Function() UI(Function() Not fMain.tmrDownloads.Enabled), 60000)
         Return UI(Function() fMain.lstSnatchedFiles.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(1).Text).ToArray())
     End Function
 
+    Private Sub StartDownload()
+        Finish(Later(Sub() fMain.conmnuitmActionsDownload.PerformClick()))
+    End Sub
+
+    ''' <summary>
+    ''' Waits until the given number of rows download at the same time.
+    ''' </summary>
+    Private Sub WaitUntilRunning(ByVal iRows As Integer)
+        WaitFor(Function() UI(Function() fMain.lstSnatchedFiles.Items.Cast(Of ListViewItem).Count(Function(i) i.SubItems(1).Text.StartsWith("D: ")) = iRows), 30000)
+    End Sub
+
     <Fact>
-    Public Sub CheckedFilesDownloadOnTwoThreads()
+    Public Sub ThreeThreadsDownloadThreeFilesAtOnce()
+        UI(Sub() fMain.txtDownloadingThreads.Text = "3")
         Dim files As New Dictionary(Of String, Byte())
         For Each sName As String In {"a.zip", "b.zip", "c.zip"}
-            files(sName) = Serve(sName, 150000)
+            files(sName) = Serve(sName, 300000)
         Next
-        site.Delay = 5
-        Dim bTrackerShown As Boolean = False
-        Dim handler As IAsyncResult = Later(Sub() fMain.conmnuitmActionsDownload.PerformClick())
-        Finish(handler)
-        WaitFor(Function()
-                    bTrackerShown = bTrackerShown OrElse UI(Function() trkTracker IsNot Nothing AndAlso fMain.panProgressBars.Controls.Contains(trkTracker))
-                    Return UI(Function() Not fMain.tmrDownloads.Enabled)
-                End Function, 60000)
+        site.Delay = 10
+        StartDownload()
+        WaitUntilRunning(3)
+        Assert.True(UI(Function() trkTracker IsNot Nothing AndAlso fMain.panProgressBars.Controls.Contains(trkTracker)))
+        WaitFor(Function() UI(Function() Not fMain.tmrDownloads.Enabled), 60000)
 
-        Assert.True(bTrackerShown)
         Assert.Equal({"Finished", "Finished", "Finished"}, UI(Function() fMain.lstSnatchedFiles.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(1).Text).ToArray()))
         For Each file In files
             Assert.Equal(file.Value, IO.File.ReadAllBytes(Path.Combine(sFolder, file.Key)))
@@ -52,6 +60,22 @@ Public Class DownloadTests
         Assert.Contains("Downloading done!", LogText)
     End Sub
 
+    <Fact>
+    Public Sub SavingWhileDownloadingLeavesTheDownloadsRunning()
+        Serve("a.zip", 100000)
+        Serve("b.zip", 100000)
+        site.Delay = 20
+        StartDownload()
+        WaitUntilRunning(2)
+
+        Finish(Later(Sub() fMain.conmnuitmSavesettings.PerformClick()))
+        WaitFor(Function() LogText.Contains("Settings saved successfully!"))
+
+        Assert.True(UI(Function() trkTracker IsNot Nothing AndAlso fMain.panProgressBars.Controls.Contains(trkTracker) AndAlso ProgressBars(1) IsNot Nothing AndAlso Not fMain.btnDownload.Enabled))
+        WaitFor(Function() UI(Function() Not fMain.tmrDownloads.Enabled), 60000)
+        Assert.Equal({"Finished", "Finished"}, UI(Function() fMain.lstSnatchedFiles.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(1).Text).ToArray()))
+        Assert.Equal("http://127.0.0.1/b.zip", Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\JALRENIA\Snootch\Snatched_Items").GetValue("Item1_Text"))
+    End Sub
     <Fact>
     Public Sub ExistingFileIsSkippedRenamedOrOverwritten()
         UI(Sub() fMain.chkAddHtmlToFilename.Checked = True)
@@ -101,36 +125,44 @@ Public Class DownloadTests
         Serve("a.zip", 2000)
         UI(Sub() fMain.lstSnatchedFiles.Items(0).Checked = False)
 
-        Finish(Later(Sub() fMain.conmnuitmActionsDownload.PerformClick()))
+        StartDownload()
 
         Assert.Contains("No files were selected!", LogText)
         Assert.False(UI(Function() fMain.tmrDownloads.Enabled))
     End Sub
 
     <Fact>
-    Public Sub StopEndsTheDownloads()
-        UI(Sub() fMain.txtDownloadingThreads.Text = "1")
-        Serve("slow.zip", 100000)
+    Public Sub StopEndsTheDownloadsKeepsTheirPartsAndADownloadAfterWorks()
+        UI(Sub() fMain.txtDownloadingThreads.Text = "3")
+        For Each sName As String In {"a.zip", "b.zip", "c.zip"}
+            Serve(sName, 100000)
+        Next
         Serve("next.zip", 2000)
         site.Delay = 200
-        Finish(Later(Sub() fMain.conmnuitmActionsDownload.PerformClick()))
-        WaitFor(Function() UI(Function() fMain.lstSnatchedFiles.Items(0).SubItems(1).Text.StartsWith("D: ")))
+        StartDownload()
+        WaitUntilRunning(3)
 
         Finish(Click(fMain.btnStopDownloading))
 
         Assert.False(UI(Function() fMain.tmrDownloads.Enabled))
-        WaitFor(Function() UI(Function() Not fMain.lstSnatchedFiles.Items(0).Checked))
-        ' The aborted download is no longer checked, so a later Download does not pick it up.
-        Assert.False(UI(Function() fMain.lstSnatchedFiles.Items(0).Checked))
-        Assert.Equal("Stopped", UI(Function() fMain.lstSnatchedFiles.Items(1).SubItems(1).Text))
+        Assert.True(UI(Function() fMain.btnDigIn.Enabled AndAlso fMain.txtDownloadPath.Enabled))
+        Assert.Equal("Stopped", UI(Function() fMain.lstSnatchedFiles.Items(3).SubItems(1).Text))
         Assert.Contains("All downloads stopped by user...", LogText)
-    End Sub
+        ' The aborted downloads are no longer checked, so a later Download does not pick them up.
+        WaitFor(Function() UI(Function() fMain.lstSnatchedFiles.CheckedItems.Count = 1))
+        For Each sName As String In {"a.zip", "b.zip", "c.zip"}
+            Assert.True(IO.File.Exists(Path.Combine(sFolder, sName)), sName)
+        Next
+        Assert.DoesNotContain("Uable to delete", LogText)
 
+        site.Delay = 0
+        Assert.Equal("Finished", Download()(3))
+    End Sub
     <Fact>
     Public Sub TrackerLimitIsSetOnlyWithinItsRange()
         Serve("slow.zip", 100000)
         site.Delay = 100
-        Finish(Later(Sub() fMain.conmnuitmActionsDownload.PerformClick()))
+        StartDownload()
         WaitFor(Function() UI(Function() trkTracker IsNot Nothing))
 
         Dim handler As IAsyncResult = Later(Sub() fMain.conmnuitmTrackerUpper.PerformClick())
