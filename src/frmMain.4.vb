@@ -329,8 +329,9 @@ Partial Public Class frmMain
 
 	Public Sub btnStopDownloading_Click_1(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnStopDownloading.Click
 		Try
-			' A live T2 means a crawl is being stopped; otherwise the downloads are stopped.
-			If Not T2 Is Nothing AndAlso T2.IsAlive Then
+			' A live T2, or a crawl still waiting on tmrPHPs, means a crawl is being stopped;
+			' otherwise the downloads are stopped.
+			If (Not T2 Is Nothing AndAlso T2.IsAlive) Or (bWaitingForTimer And tmrPHPs.Enabled) Then
 				T2.Abort()
 				T2 = Nothing
 

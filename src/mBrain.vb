@@ -432,8 +432,9 @@ Module mBrain
                 PHPs(UBound(PHPs)).Layer = iLayer
                 PHPs(UBound(PHPs)).Link = sHTMLLink
                 ReDim Preserve PHPs(UBound(PHPs) + 1)
-                ' A timer runs on the thread that starts it, so the UI thread starts this one.
-                OnUIThread(Sub() fMain.tmrPHPs.Enabled = True)
+                ' A timer runs on the thread that starts it, so the UI thread starts this one, when
+                ' PHP pages are to be drilled.
+                OnUIThread(Sub() fMain.tmrPHPs.Enabled = fMain.chkPHPs.Checked)
                 Return True
             End If
             sRootWebAddress = sHTMLLink.Substring(0, InStrRev(sHTMLLink, "/"))
@@ -881,12 +882,7 @@ Module mBrain
             If Not stream Is Nothing Then stream.Close()
             If Not dwn Is Nothing Then dwn.Close()
             If Not reader Is Nothing Then reader.Close()
-            Dim i As Integer
-            For i = 0 To UBound(PHPs) - 3
-                PHPs(i).Layer = PHPs(i + 1).Layer
-                PHPs(i).Link = PHPs(i + 1).Link
-            Next i
-            ReDim Preserve PHPs(UBound(PHPs) - 2)
+            ' tmrPHPs_Tick took the page off the queue when it navigated.
             iErrors += 1
             iUsingWebBrowser = -1
         End Try

@@ -56,6 +56,61 @@ Public Class DrillTests
         Assert.True(UI(Function() cDrillingStat.iMethodsHits(5)) > 0)
     End Sub
 
+    ''' <summary>
+    ''' Drills an address whose PHP pages are drilled after the root drill has ended, and waits
+    ''' until the whole drill is done.
+    ''' </summary>
+    Private Sub DrillWithPhps(ByVal sAddress As String)
+        UI(Sub() fMain.cmbWebAdress.Text = sAddress)
+        Finish(Click(fMain.btnDigIn))
+        WaitFor(Function() LogText.Contains("Drilling done!") AndAlso UI(Function() fMain.btnDigIn.Enabled))
+    End Sub
+
+    <Fact>
+    Public Sub MissingPhpPageIsLoggedAndTheOthersAreDrilled()
+        site.Add("/index.html", "<html><body><a href=""/one.php"" title=""1"">1</a> <a href=""/two.php"" title=""2"">2</a> <a href=""/gone.php"" title=""3"">3</a></body></html>")
+        site.Add("/one.php", "<html><body><a href=""p1.zip"">one</a></body></html>")
+        site.Add("/two.php", "<html><body><a href=""p2.zip"">two</a></body></html>")
+
+        DrillWithPhps("http://127.0.0.1/index.html")
+
+        WaitFor(Function() UI(Function() fMain.lstSnatchedFiles.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).Distinct().Count() = 2))
+        Assert.Contains("[TextDrill] Error while drilling! - ", LogText)
+        Assert.Equal(1, iErrors)
+    End Sub
+
+    <Fact>
+    Public Sub StopEndsTheDrillOfPhpPagesAndASecondDrillWorks()
+        site.Add("/index.html", "<html><body><a href=""/one.php"" title=""1"">1</a> <a href=""/two.php"" title=""2"">2</a></body></html>")
+        site.Add("/one.php", "<html><body><a href=""p1.zip"">one</a></body></html>")
+        site.Add("/two.php", "<html><body><a href=""p2.zip"">two</a></body></html>")
+        site.Delay = 3000
+        UI(Sub() fMain.cmbWebAdress.Text = "http://127.0.0.1/index.html")
+        Finish(Click(fMain.btnDigIn))
+        WaitFor(Function() site.Requests.Contains("/two.php"))
+
+        Finish(Click(fMain.btnStopDownloading))
+
+        Assert.Contains("Operation terminated by user!", LogText)
+        Assert.True(UI(Function() fMain.btnDigIn.Enabled AndAlso Not fMain.btnStopDownloading.Enabled AndAlso Not fMain.tmrPHPs.Enabled))
+        site.Delay = 0
+        ClearLog()
+        site.Add("/again.html", "<html><body><a href=""a1.zip"">a</a></body></html>")
+        Assert.Contains("http://127.0.0.1/a1.zip", Drill("http://127.0.0.1/again.html"))
+    End Sub
+
+    <Fact>
+    Public Sub PhpPagesAreNotDrilledWithTheirBoxUnchecked()
+        UI(Sub() fMain.chkPHPs.Checked = False)
+        site.Add("/index.html", "<html><body><a href=""/page.php"" title=""p"">php</a> <a href=""m.zip"">m</a></body></html>")
+        site.Add("/page.php", "<html><body><a href=""p1.zip"">one</a></body></html>")
+
+        DrillWithPhps("http://127.0.0.1/index.html")
+
+        Assert.Equal({"http://127.0.0.1/m.zip"}, UI(Function() fMain.lstSnatchedFiles.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToArray()))
+        Assert.DoesNotContain("/page.php", site.Requests)
+    End Sub
+
     <Fact>
     Public Sub NoCheckedFileTypeIsRefused()
         UI(Sub() fMain.lstFileTypes.Items(0).Checked = False)

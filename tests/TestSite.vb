@@ -10,6 +10,7 @@ Public Class TestSite
 
     Private ReadOnly listener As New HttpListener
     Public ReadOnly Pages As New ConcurrentDictionary(Of String, Byte())
+    Public ReadOnly Requests As New ConcurrentQueue(Of String)
     ''' <summary>
     ''' Milliseconds to wait after each 1000 bytes sent, for a download that is still running.
     ''' </summary>
@@ -37,6 +38,7 @@ Public Class TestSite
 
     Private Sub Answer(ByVal context As HttpListenerContext)
         Try
+            Requests.Enqueue(context.Request.Url.AbsolutePath)
             Dim body As Byte() = Nothing
             If Not Pages.TryGetValue(context.Request.Url.AbsolutePath, body) Then
                 context.Response.StatusCode = 404
