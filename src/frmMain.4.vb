@@ -653,8 +653,10 @@ Partial Public Class frmMain
 		' The copy menu is shared by both lists, and bHTMLsInFocus decides which list's link is
 		' copied.
 		If bHTMLsInFocus = False Then
-			Clipboard.SetDataObject(lstSnatchedFiles.SelectedItems(0).Text)
-			MSGLOG("File link copied to clipboard", False)
+			If lstSnatchedFiles.SelectedItems.Count > 0 Then
+				Clipboard.SetDataObject(lstSnatchedFiles.SelectedItems(0).Text)
+				MSGLOG("File link copied to clipboard", False)
+			End If
 		Else
 			If lstHTMLs.SelectedItems.Count > 0 Then
 				Clipboard.SetDataObject(lstHTMLs.SelectedItems(0).Text)

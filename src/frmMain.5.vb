@@ -552,7 +552,10 @@ Partial Public Class frmMain
         ' The new upper limit must lie between the lower limit and the maximum and must not be
         ' below the minimum. The first failed check shows its message and leaves both trkInfo and
         ' the tracker unchanged.
-        iNewValue = InputBox(Title:="Tracker - Set upper limit", Prompt:="Select a value for upper limit", DefaultResponse:=trkInfo.iUpper)
+        Dim sAnswer As String = InputBox(Title:="Tracker - Set upper limit", Prompt:="Select a value for upper limit", DefaultResponse:=trkInfo.iUpper)
+        ' Cancel gives an empty answer and changes nothing.
+        If sAnswer = "" Then Exit Sub
+        iNewValue = sAnswer
         If iNewValue > trkInfo.iMax Then
             MSGLOG("Upper limit can not be higher than maximum!", True)
             Exit Sub
@@ -570,7 +573,9 @@ Partial Public Class frmMain
 
     Private Sub conmnuitmTrackerLower_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles conmnuitmTrackerLower.Click
         Dim iNewValue As Integer
-        iNewValue = InputBox(Title:="Tracker - Set lower limit", Prompt:="Select a value for lower limit", DefaultResponse:=trkInfo.iLower)
+        Dim sAnswer As String = InputBox(Title:="Tracker - Set lower limit", Prompt:="Select a value for lower limit", DefaultResponse:=trkInfo.iLower)
+        If sAnswer = "" Then Exit Sub
+        iNewValue = sAnswer
         ' The new lower limit must lie between the minimum and the upper limit and must not exceed
         ' the maximum. A failed check changes nothing.
         If iNewValue > trkInfo.iMax Then
@@ -589,7 +594,9 @@ Partial Public Class frmMain
 
     Private Sub conmnuitmTrackerMax_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles conmnuitmTrackerMax.Click
         Dim iNewValue As Integer
-        iNewValue = InputBox(Title:="Tracker - Set maximum value", Prompt:="Select a value for miximum value", DefaultResponse:=trkInfo.iMax)
+        Dim sAnswer As String = InputBox(Title:="Tracker - Set maximum value", Prompt:="Select a value for miximum value", DefaultResponse:=trkInfo.iMax)
+        If sAnswer = "" Then Exit Sub
+        iNewValue = sAnswer
         ' The new maximum must not fall below the lower limit or the minimum.
         If iNewValue < trkInfo.iLower Then
             MSGLOG("Lower limit can not be lower than lower limit!", True)
@@ -604,7 +611,9 @@ Partial Public Class frmMain
 
     Private Sub conmnuitmTrackerMin_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles conmnuitmTrackerMin.Click
         Dim iNewValue As Integer
-        iNewValue = InputBox(Title:="Tracker - Set mimium value", Prompt:="Select a value for minimum value", DefaultResponse:=trkInfo.iMin)
+        Dim sAnswer As String = InputBox(Title:="Tracker - Set mimium value", Prompt:="Select a value for minimum value", DefaultResponse:=trkInfo.iMin)
+        If sAnswer = "" Then Exit Sub
+        iNewValue = sAnswer
         ' The new minimum must not exceed the upper limit or the maximum.
         If iNewValue > trkInfo.iUpper Then
             MSGLOG("Lower limit can not be higher than upper limit!", True)

@@ -16,10 +16,9 @@ Partial Public Class frmMain
 #End Region
 
     ''' <summary>
-    ''' Each saved entry must contain " [". The part before it becomes the address and the rest,
-    ''' from the bracket on, becomes the second column. For example, "abc [d]" gives InStr = 4, so
-    ''' the columns are "abc" and "[d]". An entry without " [" makes InStr return 0 and Substring(0,
-    ''' -1) throw.
+    ''' The part of a saved entry before " [" becomes the address and the rest, from the bracket
+    ''' on, becomes the second column. For example, "abc [d]" gives the columns "abc" and "[d]". An
+    ''' entry without " [", as one typed with Enter, is all address with an empty second column.
     ''' </summary>
     Private Sub btnWebAdress_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnWebAdress.Click
         If cmbWebAdress.Items.Count <= 0 Then 'no web adresses has been saved
@@ -32,15 +31,18 @@ Partial Public Class frmMain
         fWebAddress.lstWebAddress.Items.Clear()
         Dim objListView1ItemTmp As ListViewItem, sCurrentItem As String
         For Each sCurrentItem In cmbWebAdress.Items
-            objListView1ItemTmp = New ListViewItem(sCurrentItem.Substring(0, InStr(sCurrentItem, " [") - 1))
-            objListView1ItemTmp.SubItems.Add(sCurrentItem.Substring(InStr(sCurrentItem, " [")))
+            Dim iBracket As Integer = InStr(sCurrentItem & " [", " [")
+            objListView1ItemTmp = New ListViewItem(sCurrentItem.Substring(0, iBracket - 1))
+            objListView1ItemTmp.SubItems.Add(Mid(sCurrentItem, iBracket + 1))
             fWebAddress.lstWebAddress.Items.Add(objListView1ItemTmp)
         Next sCurrentItem
         fWebAddress.Icon = Me.Icon
         fWebAddress.ShowDialog()
     End Sub
     Private Sub frmMain_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
+        ' ExitMain ends the program on Yes, so coming back means the window stays open.
         ExitMain()
+        e.Cancel = True
     End Sub
     Private Sub lblT1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblT1.Click
         chkWebSiteAddress.Checked = Not chkWebSiteAddress.Checked

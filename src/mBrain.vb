@@ -1538,11 +1538,13 @@ Module mBrain
 
             MSGLOG(iReturnedErrors & " items removed!")
             UnLockForm()
+            OnUIThread(Sub() fMain.btnStopDownloading.Enabled = False)
             T2 = Nothing
 
         Catch ex As Exception
             MSGLOG("Error - " & ex.ToString)
             UnLockForm()
+            OnUIThread(Sub() fMain.btnStopDownloading.Enabled = False)
 
         End Try
 

@@ -177,6 +177,14 @@ Public Class DownloadTests
         Assert.Equal(100, UI(Function() trkTracker.UpperRange))
         Assert.Equal(100, trkInfo.iUpper)
 
+        ' Cancel in any of the four boxes changes nothing.
+        For Each limit As MenuItem In {fMain.conmnuitmTrackerUpper, fMain.conmnuitmTrackerLower, fMain.conmnuitmTrackerMax, fMain.conmnuitmTrackerMin}
+            handler = Later(Sub() limit.PerformClick())
+            TypeAnswer("", DialogResult.Cancel)
+            Finish(handler)
+        Next
+        Assert.Equal({100, 20, 250, 0}, {trkInfo.iUpper, trkInfo.iLower, trkInfo.iMax, trkInfo.iMin})
+
         Finish(Click(fMain.btnStopDownloading))
     End Sub
 End Class

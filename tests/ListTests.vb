@@ -41,6 +41,7 @@ Public Class ListTests
         AddRows("a.zip", "dead.zip", "b.zip", "c.zip")
 
         Verify(DialogResult.No)
+        Assert.False(UI(Function() fMain.btnStopDownloading.Enabled))
         Assert.Equal({2, 3, 2, 2}, UI(Function() fMain.lstSnatchedFiles.Items.Cast(Of ListViewItem).Select(Function(i) i.ImageIndex).ToArray()))
         Assert.Equal("1.50 kb", UI(Function() fMain.lstSnatchedFiles.Items(3).SubItems(3).Text))
         Assert.Contains("1 items removed!", LogText)
@@ -79,6 +80,10 @@ Public Class ListTests
         Assert.Equal(2, UI(Function() fMain.lstSnatchedFiles.CheckedItems.Count))
         Finish(Later(Sub() fMain.conmnuitmSelectNone.PerformClick()))
         Assert.Equal(0, UI(Function() fMain.lstSnatchedFiles.SelectedItems.Count))
+        ' Copy link with no row selected copies nothing.
+        UI(Sub() Clipboard.SetText("before"))
+        Finish(Later(Sub() fMain.conmnutimCopyFileLink.PerformClick()))
+        Assert.Equal("before", UI(Function() Clipboard.GetText()))
 
         UI(Sub() fMain.lstSnatchedFiles.Items(1).Selected = True)
         Finish(Later(Sub() fMain.conmnutimCopyFileLink.PerformClick()))

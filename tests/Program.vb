@@ -43,10 +43,14 @@ Public Module Program
     End Function
 
     ''' <summary>
-    ''' Waits until a handler started with Later has returned, its dialogs closed.
+    ''' Waits until a handler started with Later has returned, its dialogs closed. An exception it
+    ''' let out, which would end the program, fails the test.
     ''' </summary>
     Public Sub Finish(ByVal handler As IAsyncResult)
         WaitFor(Function() handler.IsCompleted)
+        Dim sError As String = sLaterError
+        sLaterError = ""
+        If sError <> "" Then Throw New Exception("The handler let out " & sError)
     End Sub
 
     ''' <summary>
@@ -93,9 +97,9 @@ Public Module Program
     End Function
 
     ''' <summary>
-    ''' Types an answer into the open InputBox and presses OK.
+    ''' Types an answer into the open InputBox and presses OK, or the button given.
     ''' </summary>
-    Public Sub TypeAnswer(ByVal sText As String)
+    Public Sub TypeAnswer(ByVal sText As String, Optional ByVal result As DialogResult = DialogResult.OK)
         Dim box As Form = Nothing
         WaitFor(Function()
                     box = UI(Function() Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.GetType Is GetType(Form) AndAlso f.Visible AndAlso f.Controls.OfType(Of TextBox).Any()))
@@ -103,7 +107,7 @@ Public Module Program
                 End Function)
         UI(Sub()
                box.Controls.OfType(Of TextBox).First().Text = sText
-               box.DialogResult = DialogResult.OK
+               box.DialogResult = result
            End Sub)
     End Sub
 

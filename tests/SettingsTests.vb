@@ -33,6 +33,17 @@ Public Class SettingsTests
     End Sub
 
     <Fact>
+    Public Sub NoToTheCloseBoxQuestionKeepsTheProgramRunning()
+        Dim handler As IAsyncResult = Later(Sub() fMain.Close())
+        Assert.Equal("Exit Snootch!", Answer(DialogResult.No))
+        Finish(handler)
+
+        Assert.True(UI(Function() fMain.Visible))
+        UI(Sub() MSGLOG("still here"))
+        Assert.Contains("still here", LogText)
+    End Sub
+
+    <Fact>
     Public Sub FileTypeIsAddedThenEditedAndABadOneRefused()
         UI(Sub() fMain.lstFileTypes.Items.Clear())
 
@@ -88,14 +99,19 @@ Public Class SettingsTests
                keyDown.Invoke(fMain.cmbWebAdress, {New KeyEventArgs(Keys.Enter)})
            End Sub)
         Assert.Equal({"http://c.example/"}, UI(Function() fMain.cmbWebAdress.Items.Cast(Of String).ToArray()))
+        Dim handler As IAsyncResult = Click(fMain.btnWebAdress)
+        Dim addresses As frmWebAddress = Dialog(Of frmWebAddress)()
+        Assert.Equal({"http://c.example/", ""}, UI(Function() {addresses.lstWebAddress.Items(0).Text, addresses.lstWebAddress.Items(0).SubItems(1).Text}))
+        UI(Sub() addresses.Close())
+        Finish(handler)
 
         UI(Sub()
                fMain.cmbWebAdress.Items.Clear()
                fMain.cmbWebAdress.Items.Add("http://a.example/ [Last accessed: 1/1/2026]")
                fMain.cmbWebAdress.Items.Add("http://b.example/ [Last accessed: 2/1/2026]")
            End Sub)
-        Dim handler As IAsyncResult = Click(fMain.btnWebAdress)
-        Dim addresses As frmWebAddress = Dialog(Of frmWebAddress)()
+        handler = Click(fMain.btnWebAdress)
+        addresses = Dialog(Of frmWebAddress)()
         Assert.Equal({"http://a.example/", "http://b.example/"}, UI(Function() addresses.lstWebAddress.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToArray()))
         Assert.Equal("[Last accessed: 2/1/2026]", UI(Function() addresses.lstWebAddress.Items(1).SubItems(1).Text))
         UI(Sub() addresses.Close())
