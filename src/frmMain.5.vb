@@ -410,6 +410,8 @@ Partial Public Class frmMain
 
         If sLink <> "" Then
             If File.Exists(sLink) = True Then
+                ' The path as the system gives it, which the viewers and programs it goes to can open.
+                sLink = Path.GetFullPath(sLink)
                 Dim sFileType As String
                 ' The last four characters are lowercased, which is why four-letter extensions are
                 ' compared without a dot: "clip.MPEG" gives "mpeg" and "page.html" gives "html".

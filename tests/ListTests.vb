@@ -117,20 +117,32 @@ Public Class ListTests
 
     <Fact>
     Public Sub OpenFileShowsADownloadedPicture()
-        AddRows("pic.png", "later.png")
-        Dim sPicture As String = Path.Combine(Path.GetTempPath(), "snootch-open.png")
-        Using b As New Bitmap(40, 10)
-            b.Save(sPicture, Imaging.ImageFormat.Png)
+        Dim sFolder As String = Path.Combine(Path.GetTempPath(), "snootch-open-" & Guid.NewGuid.ToString("N"))
+        Using b As New Bitmap(64, 48), picture As New MemoryStream
+            b.Save(picture, Imaging.ImageFormat.Jpeg)
+            site.Pages("/a.jpg") = picture.ToArray()
         End Using
+        site.Add("/index.html", "<html><body><a href=""a.jpg"">a</a></body></html>")
         UI(Sub()
-               fMain.lstSnatchedFiles.Items(0).SubItems(4).Text = sPicture
-               fMain.lstSnatchedFiles.Items(0).Selected = True
+               fMain.lstFileTypes.Items.Clear()
+               fMain.lstFileTypes.Items.Add("*.jpg").Checked = True
+               fMain.chkMethod2.Checked = True
+               fMain.cmbWebAdress.Text = "http://127.0.0.1/index.html"
+               fMain.txtDownloadPath.Text = sFolder
+               fMain.chkAddHtmlToFilename.Checked = False
+               fMain.cmbExistingFiles.SelectedIndex = 0
            End Sub)
+        Finish(Click(fMain.btnDigIn))
+        WaitFor(Function() LogText.Contains("Drilling done!") AndAlso UI(Function() fMain.btnDownload.Enabled))
+        Finish(Click(fMain.btnDownload))
+        WaitFor(Function() UI(Function() Not fMain.tmrDownloads.Enabled))
+        AddRows("later.png")
+        UI(Sub() fMain.lstSnatchedFiles.Items(0).Selected = True)
 
         Dim handler As IAsyncResult = Later(Sub() fMain.conmnuitmOpenFiles.PerformClick())
         Dim preview As frmPicturesPreview = Dialog(Of frmPicturesPreview)()
-        Assert.StartsWith("File: " & sPicture & "  Size: ", UI(Function() preview.stpanFileInfo.Text))
-        Assert.Contains("Dimention: 40x10", UI(Function() preview.stpanFileInfo.Text))
+        Assert.StartsWith("File: " & Path.Combine(sFolder, "a.jpg") & "  Size: ", UI(Function() preview.stpanFileInfo.Text))
+        Assert.Contains("Dimention: 64x48", UI(Function() preview.stpanFileInfo.Text))
         UI(Sub() preview.Close())
         Finish(handler)
 
