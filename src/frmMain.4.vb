@@ -275,6 +275,10 @@ Partial Public Class frmMain
 
 		If chkLog.Checked Then
 			panHTMLs.Dock = DockStyle.Right
+			' Mono gives the HTML list back its earlier bounds but leaves its window as wide as Fill
+			' made it, and moves the window only for a changed width.
+			panHTMLs.Width -= 1
+			panHTMLs.Width += 1
 			btnShowLog.Visible = False
 		Else
 			panHTMLs.Dock = DockStyle.Fill

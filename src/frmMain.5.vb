@@ -334,6 +334,10 @@ Partial Public Class frmMain
         If panButtons.Visible = True Then
 
             If cmbToolbarLocation.Text = "Left" Then panButtons.Dock = DockStyle.Left Else panButtons.Dock = DockStyle.Right
+            ' Mono gives the toolbar its earlier bounds on the new side but leaves its window where
+            ' it was, and moves the window only for a changed width.
+            panButtons.Width -= 1
+            panButtons.Width += 1
         End If
     End Sub
 

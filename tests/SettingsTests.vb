@@ -158,12 +158,41 @@ Public Class SettingsTests
         UI(Sub() UpdateTitlesColor(Color.Olive))
         Assert.True(UI(Function() fMain.lblT1.BackgroundImage Is Nothing AndAlso fMain.lblT1.BackColor = Color.Olive))
 
+        ' Each choice lays the window out as on the first start: the toolbar on its side and in
+        ' sight, the Log and the HTMLs list side by side at their widths. Bounds are read as the
+        ' windows on screen have them (UpdateBounds).
+        Dim updateBounds As Reflection.MethodInfo = GetType(Control).GetMethod("UpdateBounds", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance, Nothing, Type.EmptyTypes, Nothing)
+        Dim onScreen As Func(Of Control, Rectangle) = Function(c) UI(Function()
+                                                                         updateBounds.Invoke(c, Nothing)
+                                                                         Return c.Bounds
+                                                                     End Function)
+        Dim buttons As Rectangle = onScreen(fMain.panButtons)
+        Dim panels As Func(Of Rectangle()) = Function() {onScreen(fMain.panLog), onScreen(fMain.panHTMLs)}
+        Dim sideBySide As Rectangle() = panels()
+        Assert.True(sideBySide(0).Width > 0 AndAlso sideBySide(0).Right < sideBySide(1).Left)
         UI(Sub() fMain.cmbToolbarLocation.Text = "Right")
-        Assert.Equal(DockStyle.Right, UI(Function() fMain.panButtons.Dock))
+        Assert.Equal(UI(Function() fMain.ClientSize.Width), onScreen(fMain.panButtons).Right)
+        UI(Sub() fMain.cmbToolbarLocation.Text = "Left")
+        Assert.Equal(buttons, onScreen(fMain.panButtons))
 
-        Finish(Later(Sub() fMain.conmnuitmPanelsLog.PerformClick()))
-        Assert.False(UI(Function() fMain.panLog.Visible OrElse fMain.chkLog.Checked))
-        Finish(Later(Sub() fMain.conmnuitmShowAllPanels.PerformClick()))
-        Assert.True(UI(Function() fMain.panLog.Visible AndAlso fMain.chkLog.Checked))
+        UI(Sub() fMain.chkLog.Checked = False)
+        Assert.False(UI(Function() fMain.panLog.Visible))
+        UI(Sub() fMain.btnShowLog.PerformClick())
+        Assert.Equal(sideBySide, panels())
+        UI(Sub() fMain.conmnuitmHTMLs.PerformClick())
+        UI(Sub() fMain.btnShowHTMLs.PerformClick())
+        Assert.Equal(sideBySide, panels())
+        UI(Sub()
+               fMain.conmnuitmPanelsLog.PerformClick()
+               fMain.chkHTMLs.Checked = False
+               fMain.btnShowLogAndHTMLs.PerformClick()
+           End Sub)
+        Assert.Equal(sideBySide, panels())
+        UI(Sub()
+               fMain.chkHTMLs.Checked = False
+               fMain.conmnuitmPanelsLog.PerformClick()
+               fMain.conmnuitmShowAllPanels.PerformClick()
+           End Sub)
+        Assert.Equal(sideBySide, panels())
     End Sub
 End Class
