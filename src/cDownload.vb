@@ -73,8 +73,6 @@ Public Class cDownload
             End If
             Dim Request As HttpWebRequest = DirectCast(HttpWebRequest.Create(Link), HttpWebRequest)
             Request.Timeout = iThreadsTimeOut
-            ' One server takes as many connections as there are download threads.
-            Request.ServicePoint.ConnectionLimit = UBound(bThreads)
             Dim Response As HttpWebResponse = DirectCast(Request.GetResponse, System.Net.HttpWebResponse)
             local = Request.GetResponse().GetResponseStream
             ' ContentLength is -1 when the server omits it. That case is treated as a failure,

@@ -53,29 +53,33 @@ Module mBrain
             myWebRequest.Timeout = iThreadsTimeOut
             Dim myHttpWebResponse As System.Net.HttpWebResponse = myWebRequest.GetResponse()
             stream = myWebRequest.GetResponse().GetResponseStream()
-            ProgressBars(0).Value = 0
-            ' A length of -1 means the server sent none. Maximum 1 then keeps the bar still, since
-            ' it only moves when Maximum is above 1.
-            If myHttpWebResponse.ContentLength <> -1 Then
-                ProgressBars(0).Maximum = myHttpWebResponse.ContentLength
-            Else
-                ProgressBars(0).Maximum = 1
-            End If
+            OnUIThread(Sub()
+                           ProgressBars(0).Value = 0
+                           ' A length of -1 means the server sent none. Maximum 1 then keeps the
+                           ' bar still, since it only moves when Maximum is above 1.
+                           If myHttpWebResponse.ContentLength <> -1 Then
+                               ProgressBars(0).Maximum = myHttpWebResponse.ContentLength
+                           Else
+                               ProgressBars(0).Maximum = 1
+                           End If
+                       End Sub)
 
             Do
                 'Read up to 1000 bytes from the stream
                 z = stream.Read(b, 0, 1000)
 
                 'Write what we got to disk
-                If ProgressBars(0).Maximum > 1 Then
-                    ' Value must never pass Maximum, because ProgressBar throws when it does; a
-                    ' body longer than its declared length pins the bar at full.
-                    If ProgressBars(0).Value + z <= ProgressBars(0).Maximum Then
-                        ProgressBars(0).Value += z
-                    Else
-                        ProgressBars(0).Value = ProgressBars(0).Maximum
-                    End If
-                End If
+                OnUIThread(Sub()
+                               If ProgressBars(0).Maximum > 1 Then
+                                   ' Value must never pass Maximum, because ProgressBar throws when it
+                                   ' does; a body longer than its declared length pins the bar at full.
+                                   If ProgressBars(0).Value + z <= ProgressBars(0).Maximum Then
+                                       ProgressBars(0).Value += z
+                                   Else
+                                       ProgressBars(0).Value = ProgressBars(0).Maximum
+                                   End If
+                               End If
+                           End Sub)
                 ' z is 0 on the last pass, and writing 0 bytes does nothing, so writing before the
                 ' loop test is harmless.
                 dwn.Write(b, 0, z)
@@ -444,23 +448,27 @@ Module mBrain
             myWebRequest.Timeout = iThreadsTimeOut
             Dim myHttpWebResponse As System.Net.HttpWebResponse = myWebRequest.GetResponse()
             stream = myWebRequest.GetResponse().GetResponseStream()
-            ProgressBars(0).Value = 0
-            If myHttpWebResponse.ContentLength <> -1 Then
-                ProgressBars(0).Maximum = myHttpWebResponse.ContentLength
-            Else
-                ProgressBars(0).Maximum = 1
-            End If
+            OnUIThread(Sub()
+                           ProgressBars(0).Value = 0
+                           If myHttpWebResponse.ContentLength <> -1 Then
+                               ProgressBars(0).Maximum = myHttpWebResponse.ContentLength
+                           Else
+                               ProgressBars(0).Maximum = 1
+                           End If
+                       End Sub)
             Do
                 'Read up to 1000 bytes from the stream
                 bytesRead = stream.Read(buffer, 0, 1000)
                 'Write what we got to disk
-                If ProgressBars(0).Maximum > 1 Then
-                    If ProgressBars(0).Value + bytesRead <= ProgressBars(0).Maximum Then
-                        ProgressBars(0).Value += bytesRead
-                    Else
-                        ProgressBars(0).Value = ProgressBars(0).Maximum
-                    End If
-                End If
+                OnUIThread(Sub()
+                               If ProgressBars(0).Maximum > 1 Then
+                                   If ProgressBars(0).Value + bytesRead <= ProgressBars(0).Maximum Then
+                                       ProgressBars(0).Value += bytesRead
+                                   Else
+                                       ProgressBars(0).Value = ProgressBars(0).Maximum
+                                   End If
+                               End If
+                           End Sub)
                 dwn.Write(buffer, 0, bytesRead)
                 'If bytesRead comes back as zero, end of data
             Loop While bytesRead <> 0
@@ -1500,8 +1508,10 @@ Module mBrain
                            fMain.btnStopDownloading.Enabled = True
                        End Sub)
             MSGLOG("Verifying links, please wait...")
-            ProgressBars(0).Maximum = fMain.lstSnatchedFiles.Items.Count
-            ProgressBars(0).Value = 0
+            OnUIThread(Sub()
+                           ProgressBars(0).Maximum = fMain.lstSnatchedFiles.Items.Count
+                           ProgressBars(0).Value = 0
+                       End Sub)
             ' Walks a copy, since under Mono the list skips the item after one removed while walked.
             For Each y In New ArrayList(fMain.lstSnatchedFiles.Items)
                 Dim itemRequest As Net.HttpWebRequest = Net.WebRequest.Create(y.Text)
@@ -1531,10 +1541,10 @@ Module mBrain
                     iReturnedErrors += 1
                 End Try
                 z += 1
-                ProgressBars(0).PerformStep()
+                OnUIThread(Sub() ProgressBars(0).PerformStep())
             Next y
 
-            ProgressBars(0).Value = ProgressBars(0).Maximum
+            OnUIThread(Sub() ProgressBars(0).Value = ProgressBars(0).Maximum)
 
             MSGLOG(iReturnedErrors & " items removed!")
             UnLockForm()
@@ -1667,6 +1677,8 @@ Module mBrain
     Public Sub main()
 
         fMain.picSaving.Image = GetAnimation("Saving")
+        ' One server takes as many connections at once as the most download threads.
+        Net.ServicePointManager.DefaultConnectionLimit = fMain.txtDownloadingThreads.Maximum
         ' Settings load on a second thread while ShowDialog blocks this STA thread until the main
         ' form closes.
         T2 = New Threading.Thread(AddressOf LoadSettings)

@@ -125,7 +125,9 @@ Public Class ListTests
         site.Add("/index.html", "<html><body><a href=""a.jpg"">a</a></body></html>")
         UI(Sub()
                fMain.lstFileTypes.Items.Clear()
-               fMain.lstFileTypes.Items.Add("*.jpg").Checked = True
+               Dim types As ListViewItem = fMain.lstFileTypes.Items.Add("*.jpg")
+               types.SubItems.Add("Pictures")
+               types.Checked = True
                fMain.chkMethod2.Checked = True
                fMain.cmbWebAdress.Text = "http://127.0.0.1/index.html"
                fMain.txtDownloadPath.Text = sFolder
