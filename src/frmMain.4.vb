@@ -527,6 +527,7 @@ Partial Public Class frmMain
 					MSGLOG("Drilling done!", False)
 					tmrPHPs.Enabled = False
 					UnLockForm()
+					btnStopDownloading.Enabled = False
 				End If
 			End If
 		Catch e2 As Exception

@@ -77,6 +77,7 @@ Public Class DrillTests
         WaitFor(Function() UI(Function() fMain.lstSnatchedFiles.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).Distinct().Count() = 2))
         Assert.Contains("[TextDrill] Error while drilling! - ", LogText)
         Assert.Equal(1, iErrors)
+        Assert.False(UI(Function() fMain.btnStopDownloading.Enabled))
     End Sub
 
     <Fact>
