@@ -53,33 +53,14 @@ Module mBrain
             myWebRequest.Timeout = iThreadsTimeOut
             Dim myHttpWebResponse As System.Net.HttpWebResponse = myWebRequest.GetResponse()
             stream = myWebRequest.GetResponse().GetResponseStream()
-            OnUIThread(Sub()
-                           ProgressBars(0).Value = 0
-                           ' A length of -1 means the server sent none. Maximum 1 then keeps the
-                           ' bar still, since it only moves when Maximum is above 1.
-                           If myHttpWebResponse.ContentLength <> -1 Then
-                               ProgressBars(0).Maximum = myHttpWebResponse.ContentLength
-                           Else
-                               ProgressBars(0).Maximum = 1
-                           End If
-                       End Sub)
+            StartPageProgress(myHttpWebResponse.ContentLength)
 
             Do
                 'Read up to 1000 bytes from the stream
                 z = stream.Read(b, 0, 1000)
 
                 'Write what we got to disk
-                OnUIThread(Sub()
-                               If ProgressBars(0).Maximum > 1 Then
-                                   ' Value must never pass Maximum, because ProgressBar throws when it
-                                   ' does; a body longer than its declared length pins the bar at full.
-                                   If ProgressBars(0).Value + z <= ProgressBars(0).Maximum Then
-                                       ProgressBars(0).Value += z
-                                   Else
-                                       ProgressBars(0).Value = ProgressBars(0).Maximum
-                                   End If
-                               End If
-                           End Sub)
+                UpdatePageProgress(z)
                 ' z is 0 on the last pass, and writing 0 bytes does nothing, so writing before the
                 ' loop test is harmless.
                 dwn.Write(b, 0, z)
@@ -448,27 +429,12 @@ Module mBrain
             myWebRequest.Timeout = iThreadsTimeOut
             Dim myHttpWebResponse As System.Net.HttpWebResponse = myWebRequest.GetResponse()
             stream = myWebRequest.GetResponse().GetResponseStream()
-            OnUIThread(Sub()
-                           ProgressBars(0).Value = 0
-                           If myHttpWebResponse.ContentLength <> -1 Then
-                               ProgressBars(0).Maximum = myHttpWebResponse.ContentLength
-                           Else
-                               ProgressBars(0).Maximum = 1
-                           End If
-                       End Sub)
+            StartPageProgress(myHttpWebResponse.ContentLength)
             Do
                 'Read up to 1000 bytes from the stream
                 bytesRead = stream.Read(buffer, 0, 1000)
                 'Write what we got to disk
-                OnUIThread(Sub()
-                               If ProgressBars(0).Maximum > 1 Then
-                                   If ProgressBars(0).Value + bytesRead <= ProgressBars(0).Maximum Then
-                                       ProgressBars(0).Value += bytesRead
-                                   Else
-                                       ProgressBars(0).Value = ProgressBars(0).Maximum
-                                   End If
-                               End If
-                           End Sub)
+                UpdatePageProgress(bytesRead)
                 dwn.Write(buffer, 0, bytesRead)
                 'If bytesRead comes back as zero, end of data
             Loop While bytesRead <> 0
@@ -1028,6 +994,35 @@ Module mBrain
         If fMain.lstSnatchedFiles.Items(iItemIndex).SubItems(1).Text <> "Finished" And InStr(fMain.lstSnatchedFiles.Items(iItemIndex).SubItems(1).Text, "Skipped") = 0 And InStr(fMain.lstSnatchedFiles.Items(iItemIndex).SubItems(1).Text, "Error") = 0 Then
             fMain.lstSnatchedFiles.Items(iItemIndex).SubItems(1).Text = sDownload
             fMain.lstSnatchedFiles.Items(iItemIndex).SubItems(2).Text = sSpeed
+        End If
+    End Sub
+    ''' <summary>
+    ''' Readies ProgressBars(0) for a page download, on the UI thread. A length of -1 means the
+    ''' server sent none. Maximum 1 then keeps the bar still, since it only moves when Maximum is
+    ''' above 1.
+    ''' </summary>
+    Public Sub StartPageProgress(ByVal lContentLength As Long)
+        If fMain.InvokeRequired Then OnUIThread(Sub() StartPageProgress(lContentLength)) : Exit Sub
+        ProgressBars(0).Value = 0
+        If lContentLength <> -1 Then
+            ProgressBars(0).Maximum = lContentLength
+        Else
+            ProgressBars(0).Maximum = 1
+        End If
+    End Sub
+    ''' <summary>
+    ''' Moves ProgressBars(0) on by the bytes just read, on the UI thread.
+    ''' </summary>
+    Public Sub UpdatePageProgress(ByVal iBytesRead As Integer)
+        If fMain.InvokeRequired Then OnUIThread(Sub() UpdatePageProgress(iBytesRead)) : Exit Sub
+        If ProgressBars(0).Maximum > 1 Then
+            ' Value must never pass Maximum, because ProgressBar throws when it does; a body longer
+            ' than its declared length pins the bar at full.
+            If ProgressBars(0).Value + iBytesRead <= ProgressBars(0).Maximum Then
+                ProgressBars(0).Value += iBytesRead
+            Else
+                ProgressBars(0).Value = ProgressBars(0).Maximum
+            End If
         End If
     End Sub
     Public Sub UpdateThread(ByVal iThreadIndex As Integer, ByVal bThreadState As Boolean)
