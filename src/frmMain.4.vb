@@ -336,7 +336,8 @@ Partial Public Class frmMain
 			' A live T2, or a crawl still waiting on tmrPHPs, means a crawl is being stopped;
 			' otherwise the downloads are stopped.
 			If (Not T2 Is Nothing AndAlso T2.IsAlive) Or (bWaitingForTimer And tmrPHPs.Enabled) Then
-				T2.Abort()
+				' A crawl waiting on tmrPHPs may have no T2 left, a settings save having cleared it.
+				If Not T2 Is Nothing Then T2.Abort()
 				T2 = Nothing
 
 				If Not T3 Is Nothing Then
