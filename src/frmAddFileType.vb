@@ -19,9 +19,10 @@ Public Class frmAddFileType
                 objListView1ItemTmp.ImageIndex = lstFileTypeIcons.SelectedItems(0).Index 'icon index
             End If
             If iSelectedItemIndex <> -1 Then
+                ' An edited type keeps its check; a newly added one starts checked.
+                objListView1ItemTmp.Checked = fMain.lstFileTypes.Items.Item(iSelectedItemIndex).Checked
                 fMain.lstFileTypes.Items.Item(iSelectedItemIndex) = objListView1ItemTmp 'edit mode
             Else
-                ' Only newly added types start checked.
                 objListView1ItemTmp.Checked = True
                 fMain.lstFileTypes.Items.Add(objListView1ItemTmp) 'add mode
             End If

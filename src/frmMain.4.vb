@@ -38,7 +38,7 @@ Partial Public Class frmMain
 		Dim sAddress As String
 		' Strip the " [Last accessed: ...]" suffix that is added below, so that a history entry
 		' picked from the list gives back the bare address.
-		If InStr(cmbWebAdress.Text, "[") Then
+		If InStr(cmbWebAdress.Text, " [") Then
 			sAddress = cmbWebAdress.Text.Substring(0, InStr(cmbWebAdress.Text, " [") - 1)
 		Else
 			sAddress = cmbWebAdress.Text
@@ -54,7 +54,7 @@ Partial Public Class frmMain
 		If CheckValidHTMLLink(sAddress) Then
 			Dim obj As Object
 			For Each obj In cmbWebAdress.Items
-				If InStr(obj, sAddress) Then
+				If obj = sAddress Or InStr(obj, sAddress & " [") = 1 Then
 					iItem = iCount
 					Exit For
 				End If
@@ -428,6 +428,7 @@ Partial Public Class frmMain
 				UpdateFilesIcons()
 			End If
 		Catch ex As Exception
+			MSGLOG("btnStopDownloading_Click() - " & ex.Message, False)
 		End Try
 	End Sub
 
@@ -517,6 +518,7 @@ Partial Public Class frmMain
 					If iUsingWebBrowser = -1 Then
 						WebBrowser.Navigate(PHPs(UBound(PHPs) - 1).Link)
 						iUsingWebBrowser = 1
+						iPHPLayer = PHPs(UBound(PHPs) - 1).Layer
 
 						ReDim Preserve PHPs(UBound(PHPs) - 1)
 					End If
@@ -541,9 +543,9 @@ Partial Public Class frmMain
 		If Not WebBrowser.Document Is Nothing Then
 			Dim d As mshtml.HTMLDocumentClass = WebBrowser.Document
 			Dim s As String = d.body.innerHTML
-			' tmrPHPs_Tick shrank the queue when it navigated, so the page that completed now
-			' stands at UBound.
-			DrillText(s, PHPs(UBound(PHPs)).Layer, d.url)
+			' tmrPHPs_Tick kept the layer of the page it navigated to, since the queue can take new
+			' pages while it loads.
+			DrillText(s, iPHPLayer, d.url)
 		End If
 	End Sub
 
@@ -584,8 +586,8 @@ Partial Public Class frmMain
 	Private Sub lstSnatchedFiles_ItemCheck(ByVal sender As Object, ByVal e As System.Windows.Forms.ItemCheckEventArgs) Handles lstSnatchedFiles.ItemCheck
 		If Not Downloads Is Nothing Then
 			' Putting back the current value cancels the check change, which freezes the selection
-			' while Downloads has a UBound above 1.
-			If UBound(Downloads) > 1 Then
+			' while Downloads has a UBound above 0, as it has from one thread on.
+			If UBound(Downloads) > 0 Then
 				e.NewValue = e.CurrentValue
 			End If
 		End If

@@ -302,6 +302,7 @@ Partial Public Class frmMain
         chkWebSiteAddress.Checked = True
         chkProgressBars.Checked = True
         panButtons.Visible = True
+        conmnuitmButtonsBar.Checked = True
         chkSettings.Checked = True
     End Sub
 
@@ -350,7 +351,8 @@ Partial Public Class frmMain
 
         ColorDlg.AllowFullOpen = True
 
-        ColorDlg.Color = btnTitlesColor.BackColor
+        ' The dialog opens on the clicked button's color.
+        ColorDlg.Color = sender.BackColor
 
         ColorDlg.FullOpen = True
 
@@ -462,7 +464,7 @@ Partial Public Class frmMain
 
             ' Combo entries may carry a label after " [". Only the part before it is used as the
             ' link, so "abc [Gallery]" gives "abc".
-            If InStr(cmbWebAdress.Text, "[") Then
+            If InStr(cmbWebAdress.Text, " [") Then
                 sLink = cmbWebAdress.Text.Substring(0, InStr(cmbWebAdress.Text, " [") - 1)
             Else
                 sLink = cmbWebAdress.Text
@@ -473,10 +475,9 @@ Partial Public Class frmMain
                 'Valid link, search through combo box to check if it isn't there already
 
                 For Each sItem In cmbWebAdress.Items
-                    ' This is a substring test, so an existing entry that merely contains the
-                    ' link, including a labelled one, counts as a duplicate. An invalid or
-                    ' duplicate link adds nothing.
-                    If InStr(sItem, sLink) <> 0 Then
+                    ' An entry that is the link, bare or labelled, counts as a duplicate. An
+                    ' invalid or duplicate link adds nothing.
+                    If sItem = sLink Or InStr(sItem, sLink & " [") = 1 Then
                         'Already in list, exit
                         Exit Sub
                     End If
@@ -489,6 +490,17 @@ Partial Public Class frmMain
                 Exit Sub
             End If
         End If
+    End Sub
+
+    Private Sub SettingsBox_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtDownloadPath.Enter, txtMoviePlayerPath.Enter, txtExternalPicturesViewerPath.Enter, txtLogFilePath.Enter, txtDownloadingThreads.Enter, numThreadsTimeout.Enter, txtDrillingLayers.Enter
+        ' Delete, Ctrl+C and Ctrl+A typed in a settings box are the box's own. The panel's menu
+        ' would take them as the files list's shortcuts, so the panel has none while a box has
+        ' the focus.
+        panSettings.ContextMenu = Nothing
+    End Sub
+
+    Private Sub SettingsBox_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtDownloadPath.Leave, txtMoviePlayerPath.Leave, txtExternalPicturesViewerPath.Leave, txtLogFilePath.Leave, txtDownloadingThreads.Leave, numThreadsTimeout.Leave, txtDrillingLayers.Leave
+        panSettings.ContextMenu = conmnuMain
     End Sub
 
     Private Sub chkExternalViewer_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkExternalViewer.CheckedChanged
@@ -603,9 +615,12 @@ Partial Public Class frmMain
         Dim sAnswer As String = InputBox(Title:="Tracker - Set maximum value", Prompt:="Select a value for miximum value", DefaultResponse:=trkInfo.iMax)
         If sAnswer = "" Then Exit Sub
         iNewValue = sAnswer
-        ' The new maximum must not fall below the lower limit or the minimum.
+        ' The new maximum must not fall below the lower limit, the upper limit or the minimum.
         If iNewValue < trkInfo.iLower Then
             MSGLOG("Lower limit can not be lower than lower limit!", True)
+            Exit Sub
+        ElseIf iNewValue < trkInfo.iUpper Then
+            MSGLOG("Maximum can not be lower than upper limit!", True)
             Exit Sub
         ElseIf iNewValue < trkInfo.iMin Then
             MSGLOG("Upper limit can not be lower than minimum!", True)

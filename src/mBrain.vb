@@ -33,6 +33,8 @@ Module mBrain
 
         Try
 
+            ' An empty address has nothing to drill; the form is left unlocked, with Stop! off.
+            If sRootWebAddress = "" Then UnLockForm() : Exit Sub
             OnUIThread(Sub() fMain.btnStopDownloading.Enabled = True)
             LockForm()
             Dim b(999) As Byte, z As Integer
@@ -41,7 +43,6 @@ Module mBrain
             Dim lnDrillHTMLs As Integer
             Dim sHTMLStr, sHTML As String
 
-            If sRootWebAddress = "" Then Exit Sub
             ' Colons are removed because Windows file names cannot hold them; under a culture that
             ' writes 14:05:09, the name ends "140509.tmp".
             path = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) & "\Snootch" & Now.ToLongTimeString.Replace(":", "") & ".tmp"
@@ -141,11 +142,11 @@ Module mBrain
                     sHTMLStr = sHTMLStr.Substring(lnDrillHTMLs - 1)
                     x = ""
                     If InStr(LCase(sHTMLStr).Substring(0, InStr(LCase(sHTMLStr), Chr(34))), ".html") Then
-                        x = sHTMLStr.Substring(0, InStr(LCase(sHTMLStr).Substring(0, InStr(LCase(sHTMLStr), " ")), "html") - 1) & "html"
+                        x = sHTMLStr.Substring(0, InStr(LCase(sHTMLStr).Substring(0, InStr(LCase(sHTMLStr), Chr(34))), "html") - 1) & "html"
                         AddHTMLLink(x)
                         If fMain.chkStatistics.Checked = True Then cDrillingStat.iMethodsHits(1) += 1
                     ElseIf InStr(LCase(sHTMLStr).Substring(0, InStr(LCase(sHTMLStr), Chr(34))), ".htm") Then
-                        x = sHTMLStr.Substring(0, InStr(LCase(sHTMLStr).Substring(0, InStr(LCase(sHTMLStr), " ")), "htm") - 1) & "htm"
+                        x = sHTMLStr.Substring(0, InStr(LCase(sHTMLStr).Substring(0, InStr(LCase(sHTMLStr), Chr(34))), "htm") - 1) & "htm"
                         AddHTMLLink(x)
                         If fMain.chkStatistics.Checked = True Then cDrillingStat.iMethodsHits(1) += 1
                     ElseIf InStr(LCase(sHTMLStr).Substring(1, InStr(LCase(sHTMLStr), Chr(34))), ".php") Then
@@ -327,8 +328,9 @@ Module mBrain
             Next y
             MSGLOG("Drilling HTMLs leftovers...")
             If iHTMLsIndex < fMain.lstHTMLs.Items.Count Then
-                While iHTMLsIndex < fMain.lstHTMLs.Items.Count - 1
-                    Dim bDrilled As Boolean = DrillMore(fMain.lstHTMLs.Items(iHTMLsIndex).Text, fMain.txtDrillingLayers.Text)
+                While iHTMLsIndex < fMain.lstHTMLs.Items.Count
+                    y = fMain.lstHTMLs.Items(iHTMLsIndex)
+                    Dim bDrilled As Boolean = DrillMore(y.Text, fMain.txtDrillingLayers.Text)
                     OnUIThread(Sub()
                                    If bDrilled = False Then
                                        y.ForeColor = Color.Red
@@ -412,14 +414,16 @@ Module mBrain
             If InStr(sHTMLLink, "php") Then
                 ' PHPs always ends with one empty slot. The new entry fills that slot and ReDim
                 ' Preserve adds a fresh one, so a queue of length 2 holds one link at index 0 and
-                ' Nothing at index 1.
-                PHPs(UBound(PHPs)) = New cPHP
-                PHPs(UBound(PHPs)).Layer = iLayer
-                PHPs(UBound(PHPs)).Link = sHTMLLink
-                ReDim Preserve PHPs(UBound(PHPs) + 1)
-                ' A timer runs on the thread that starts it, so the UI thread starts this one, when
-                ' PHP pages are to be drilled.
-                OnUIThread(Sub() fMain.tmrPHPs.Enabled = fMain.chkPHPs.Checked)
+                ' Nothing at index 1. tmrPHPs_Tick shrinks the queue on the UI thread, so the entry
+                ' is added there too; a timer also runs on the thread that starts it, so the UI
+                ' thread starts this one, when PHP pages are to be drilled.
+                OnUIThread(Sub()
+                               PHPs(UBound(PHPs)) = New cPHP
+                               PHPs(UBound(PHPs)).Layer = iLayer
+                               PHPs(UBound(PHPs)).Link = sHTMLLink
+                               ReDim Preserve PHPs(UBound(PHPs) + 1)
+                               fMain.tmrPHPs.Enabled = fMain.chkPHPs.Checked
+                           End Sub)
                 Return True
             End If
             sRootWebAddress = sHTMLLink.Substring(0, InStrRev(sHTMLLink, "/"))
@@ -502,11 +506,11 @@ Module mBrain
                     sHTMLStr = sHTMLStr.Substring(lnDrillHTMLs - 1)
                     x = ""
                     If InStr(LCase(sHTMLStr).Substring(0, InStr(LCase(sHTMLStr), Chr(34))), ".html") Then
-                        x = sHTMLStr.Substring(0, InStr(LCase(sHTMLStr).Substring(0, InStr(LCase(sHTMLStr), " ")), "html") - 1) & "html"
+                        x = sHTMLStr.Substring(0, InStr(LCase(sHTMLStr).Substring(0, InStr(LCase(sHTMLStr), Chr(34))), "html") - 1) & "html"
                         AddHTMLLink(x)
                         If fMain.chkStatistics.Checked = True Then cDrillingStat.iMethodsHits(1) += 1
                     ElseIf InStr(LCase(sHTMLStr).Substring(0, InStr(LCase(sHTMLStr), Chr(34))), ".htm") Then
-                        x = sHTMLStr.Substring(0, InStr(LCase(sHTMLStr).Substring(0, InStr(LCase(sHTMLStr), " ")), "htm") - 1) & "htm"
+                        x = sHTMLStr.Substring(0, InStr(LCase(sHTMLStr).Substring(0, InStr(LCase(sHTMLStr), Chr(34))), "htm") - 1) & "htm"
                         AddHTMLLink(x)
                         If fMain.chkStatistics.Checked = True Then cDrillingStat.iMethodsHits(1) += 1
                     ElseIf InStr(LCase(sHTMLStr).Substring(1, InStr(LCase(sHTMLStr), Chr(34))), ".php") Then
@@ -1065,6 +1069,7 @@ Module mBrain
         End If
 
         m.ReleaseMutex()
+        m.Close()
 
     End Sub
 
@@ -1414,7 +1419,7 @@ Module mBrain
                 .Top = CInt(reg.GetValue("Form_Top", 0))
                 ' The value comes back as the text SetValue wrote, so only "Normal" and
                 ' "Maximized" are matched.
-                Select Case reg.GetValue("Form_WindowState", 0)
+                Select Case reg.GetValue("Form_WindowState", "")
                     Case "Normal"
                         .WindowState = FormWindowState.Normal
                     Case "Maximized"
@@ -1768,6 +1773,8 @@ Module mBrain
                 frmTemp.stpanFileInfo.Text = "File: " & finfo.FullName & "  Size: " & CStr(finfo.Length / 1000) & "Kb  Dimention: " & img.Width & "x" & img.Height & "  Downloaded date: " & CDate(finfo.LastWriteTime)
                 frmTemp.picPreview.Image = img
                 frmTemp.ShowDialog()
+                frmTemp.Dispose()
+                img.Dispose()
             End If
 
         Else

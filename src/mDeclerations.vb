@@ -59,6 +59,10 @@ Module mDeclerations
   ''' Holds two entries, indices 0 and 1, both Nothing until assigned.
   ''' </summary>
   Public PHPs(1) As cPHP
+  ''' <summary>
+  ''' The layer of the page the WebBrowser is loading.
+  ''' </summary>
+  Public iPHPLayer As Integer
 
 #End Region
 

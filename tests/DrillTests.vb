@@ -45,6 +45,23 @@ Public Class DrillTests
     End Sub
 
     <Fact>
+    Public Sub PagesFoundOnASublayerAreDrilledAndTheHistoryKeepsOtherAddresses()
+        UI(Sub() fMain.cmbWebAdress.Items.Add("http://127.0.0.1/index.html [Last accessed: 1/1/2026]"))
+        site.Add("/", "<html><body><a href=""m.zip"">m</a> <a href=""http://127.0.0.1/mid.html"">mid</a></body></html>")
+        site.Add("/mid.html", "<html><body><a href=""http://127.0.0.1/deep.html"">deep</a></body></html>")
+        site.Add("/deep.html", "<html><body><a href=""d.zip"">d</a></body></html>")
+
+        Assert.Equal({"http://127.0.0.1/d.zip", "http://127.0.0.1/m.zip"}, Drill("http://127.0.0.1/"))
+
+        Assert.DoesNotContain("Error while drilling!", LogText)
+        Assert.Equal({"http://127.0.0.1/mid.html", "http://127.0.0.1/deep.html"}, UI(Function() fMain.lstHTMLs.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToArray()))
+        Assert.Equal({Color.Green, Color.Green}, UI(Function() fMain.lstHTMLs.Items.Cast(Of ListViewItem).Select(Function(i) i.ForeColor).ToArray()))
+        Dim history As String() = UI(Function() fMain.cmbWebAdress.Items.Cast(Of String).ToArray())
+        Assert.Contains("http://127.0.0.1/index.html [Last accessed: 1/1/2026]", history)
+        Assert.Contains(history, Function(sItem) sItem.StartsWith("http://127.0.0.1/ [Last accessed: "))
+    End Sub
+
+    <Fact>
     Public Sub PhpPageIsDrilledThroughTheBrowser()
         site.Add("/index.html", "<html><body><a href=""/page.php"" title=""p"">php</a></body></html>")
         site.Add("/page.php", "<html><head><title>t</title></head><body><a href=""p1.zip"">one</a></body></html>")
@@ -78,6 +95,21 @@ Public Class DrillTests
         Assert.Contains("[TextDrill] Error while drilling! - ", LogText)
         Assert.Equal(1, iErrors)
         Assert.False(UI(Function() fMain.btnStopDownloading.Enabled))
+    End Sub
+
+    <Fact>
+    Public Sub PhpPageQueuedWhileAnotherLoadsIsDrilledToo()
+        ' one.php is still loading when the drill of mid.html queues two.php.
+        site.Add("/index.html", "<html><body><a href=""/one.php"" title=""1"">1</a> <a href=""http://127.0.0.1/mid.html"">mid</a> </body></html>")
+        site.Add("/one.php", "<html><body><a href=""p1.zip"">one</a> " & New String("x"c, 5000) & "</body></html>")
+        site.Add("/mid.html", "<html><body><a href=""/two.php"" title=""2"">2</a> " & New String("x"c, 2500) & "</body></html>")
+        site.Add("/two.php", "<html><body><a href=""p2.zip"">two</a></body></html>")
+        site.Delay = 600
+
+        DrillWithPhps("http://127.0.0.1/index.html")
+
+        WaitFor(Function() UI(Function() fMain.lstSnatchedFiles.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).Distinct().Count() = 2))
+        Assert.Equal(0, iErrors)
     End Sub
 
     <Fact>
@@ -128,6 +160,12 @@ Public Class DrillTests
 
         Assert.Contains("[Root layer] Error while drilling! - ", LogText)
         Assert.True(UI(Function() fMain.lstFileTypes.Enabled AndAlso Not fMain.btnStopDownloading.Enabled))
+
+        ' An empty address drills nothing and leaves the form unlocked.
+        UI(Sub() fMain.cmbWebAdress.Text = "")
+        Finish(Click(fMain.btnDigIn))
+        WaitFor(Function() UI(Function() Not T2.IsAlive))
+        Assert.True(UI(Function() fMain.btnDigIn.Enabled AndAlso fMain.lstFileTypes.Enabled AndAlso Not fMain.btnStopDownloading.Enabled))
     End Sub
 
     <Fact>

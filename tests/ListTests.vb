@@ -86,6 +86,14 @@ Public Class ListTests
         Assert.Equal("before", UI(Function() Clipboard.GetText()))
 
         UI(Sub() fMain.lstSnatchedFiles.Items(1).Selected = True)
+        ' Delete typed in a settings box is the box's, not the list's.
+        UI(Sub()
+               fMain.tabctrlSettings.SelectedIndex = 1
+               fMain.txtDownloadPath.Focus()
+               fMain.txtDownloadPath.PreProcessMessage(Message.Create(fMain.txtDownloadPath.Handle, &H100, New IntPtr(Keys.Delete), IntPtr.Zero))
+               fMain.lstSnatchedFiles.Focus()
+           End Sub)
+        Assert.Equal({"e.jpg", "f.jpg"}, Rows())
         Finish(Later(Sub() fMain.conmnutimCopyFileLink.PerformClick()))
         Assert.Equal("http://127.0.0.1/f.jpg", UI(Function() Clipboard.GetText()))
         Finish(Later(Sub() fMain.conmnuitmRemoveSelected.PerformClick()))

@@ -104,6 +104,14 @@ Public Class SettingsTests
         Assert.Equal({"http://c.example/", ""}, UI(Function() {addresses.lstWebAddress.Items(0).Text, addresses.lstWebAddress.Items(0).SubItems(1).Text}))
         UI(Sub() addresses.Close())
         Finish(handler)
+        ' An address that another one starts with, and one holding a bracket, are new entries.
+        UI(Sub()
+               fMain.cmbWebAdress.Text = "http://c.example"
+               keyDown.Invoke(fMain.cmbWebAdress, {New KeyEventArgs(Keys.Enter)})
+               fMain.cmbWebAdress.Text = "http://c.example/a[1].html"
+               keyDown.Invoke(fMain.cmbWebAdress, {New KeyEventArgs(Keys.Enter)})
+           End Sub)
+        Assert.Equal(3, UI(Function() fMain.cmbWebAdress.Items.Count))
 
         UI(Sub()
                fMain.cmbWebAdress.Items.Clear()
