@@ -586,8 +586,8 @@ Partial Public Class frmMain
 	Private Sub lstSnatchedFiles_ItemCheck(ByVal sender As Object, ByVal e As System.Windows.Forms.ItemCheckEventArgs) Handles lstSnatchedFiles.ItemCheck
 		If Not Downloads Is Nothing Then
 			' Putting back the current value cancels the check change, which freezes the selection
-			' while Downloads has a UBound above 0, as it has from one thread on.
-			If UBound(Downloads) > 0 Then
+			' while Downloads has a UBound above 1.
+			If UBound(Downloads) > 1 Then
 				e.NewValue = e.CurrentValue
 			End If
 		End If
