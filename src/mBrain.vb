@@ -153,7 +153,7 @@ Module mBrain
                         x = sHTMLStr.Substring(1)
                         Dim lTemp As Integer
                         lTemp = InStr(LCase(sHTMLStr), " ")
-                        If lTemp < InStr(LCase(x), Chr(34)) Then
+                        If lTemp > 0 And lTemp < InStr(LCase(x), Chr(34)) Then
                             x = x.Substring(0, lTemp)
                         Else
                             x = x.Substring(0, InStr(LCase(x), Chr(34)))
@@ -473,7 +473,7 @@ Module mBrain
                     x = sHTMLStr.Substring(1)
                     Dim lTemp As Integer
                     lTemp = InStr(LCase(sHTMLStr), " ")
-                    If lTemp < InStr(LCase(x), Chr(34)) Then
+                    If lTemp > 0 And lTemp < InStr(LCase(x), Chr(34)) Then
                         x = x.Substring(0, lTemp)
                     Else
                         x = x.Substring(0, InStr(LCase(x), Chr(34)))
@@ -517,7 +517,7 @@ Module mBrain
                         x = sHTMLStr.Substring(1)
                         Dim lTemp As Integer
                         lTemp = InStr(LCase(sHTMLStr), " ")
-                        If lTemp < InStr(LCase(x), Chr(34)) Then
+                        If lTemp > 0 And lTemp < InStr(LCase(x), Chr(34)) Then
                             x = x.Substring(0, lTemp)
                         Else
                             x = x.Substring(0, InStr(LCase(x), Chr(34)))

@@ -63,12 +63,14 @@ Public Class DrillTests
 
     <Fact>
     Public Sub PhpPageIsDrilledThroughTheBrowser()
-        site.Add("/index.html", "<html><body><a href=""/page.php"" title=""p"">php</a></body></html>")
+        site.Add("/index.html", "<html><body><a href=""/page.php"" title=""p"">php</a> <a href=""/last.php"">last</a></body></html>")
         site.Add("/page.php", "<html><head><title>t</title></head><body><a href=""p1.zip"">one</a></body></html>")
+        site.Add("/last.php", "<html><body><a href=""p2.zip"">two</a></body></html>")
 
         Drill("http://127.0.0.1/index.html")
 
         WaitFor(Function() UI(Function() fMain.lstSnatchedFiles.Items.Cast(Of ListViewItem).Any(Function(i) i.Text = "http://127.0.0.1/p1.zip")))
+        WaitFor(Function() UI(Function() fMain.lstSnatchedFiles.Items.Cast(Of ListViewItem).Any(Function(i) i.Text = "http://127.0.0.1/p2.zip")))
         Assert.Contains("[TextDrill] - Drilling http://127.0.0.1/page.php...", LogText)
         Assert.True(UI(Function() cDrillingStat.iMethodsHits(5)) > 0)
     End Sub
