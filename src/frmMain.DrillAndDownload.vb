@@ -307,7 +307,7 @@ Partial Public Class frmMain
 
 		' Eight buttons share panButtons evenly. For example, a height of 400 gives 50 per button,
 		' and btnExit sits at 350.
-		btnDownload.Height = panButtons.Height / 8
+		btnDownload.Height = panButtons.Height / BUTTONSNUM
 		btnDigIn.Top = btnDownload.Height
 		btnDigIn.Height = btnDownload.Height
 		btnStopDownloading.Top = btnDownload.Height * 2
