@@ -47,13 +47,13 @@ Partial Public Class frmMain
         ' object. Setting this property immediately sorts the 
         ' ListView using the ListViewItemComparer object.
         lstSnatchedFiles.ListViewItemSorter = New ListViewItemComparer(e.Column, lstSnatchedFiles.Sorting)
-        Dim Width As Integer
+        Dim iColumn As Integer
         Dim iColumnX As Integer
 
         ' This adds the widths of columns 0 through the clicked one, so iColumnX ends at the right
         ' edge of that column; with widths 100, 80 and 60, clicking column 1 gives 180.
-        For Width = 0 To e.Column
-            iColumnX = iColumnX + lstSnatchedFiles.Columns(Width).Width
+        For iColumn = 0 To e.Column
+            iColumnX = iColumnX + lstSnatchedFiles.Columns(iColumn).Width
         Next
 
         ' After this handler, sortColumn and iSortingColumn both hold the clicked column.
