@@ -11,20 +11,20 @@ Public Class frmAddFileType
         ' InStr gives 0 when "*." is absent, so the And yields 0 (False). Otherwise it yields the
         ' position, which counts as True.
         If (InStr(txtExtentions.Text, "*.")) And (Trim(txtFileTitle.Text) <> "") Then
-            Dim objListView1ItemTmp As New ListViewItem(txtExtentions.Text)
-            objListView1ItemTmp.SubItems.Add(txtFileTitle.Text)
+            Dim itemFileType As New ListViewItem(txtExtentions.Text)
+            itemFileType.SubItems.Add(txtFileTitle.Text)
             If lstFileTypeIcons.SelectedItems.Count > 0 Then
                 ' The icon's list position doubles as its index in fMain.imglstMain, so both lists
                 ' must stay in the same order.
-                objListView1ItemTmp.ImageIndex = lstFileTypeIcons.SelectedItems(0).Index 'icon index
+                itemFileType.ImageIndex = lstFileTypeIcons.SelectedItems(0).Index 'icon index
             End If
             If iSelectedItemIndex <> -1 Then
                 ' An edited type keeps its check; a newly added one starts checked.
-                objListView1ItemTmp.Checked = fMain.lstFileTypes.Items.Item(iSelectedItemIndex).Checked
-                fMain.lstFileTypes.Items.Item(iSelectedItemIndex) = objListView1ItemTmp 'edit mode
+                itemFileType.Checked = fMain.lstFileTypes.Items.Item(iSelectedItemIndex).Checked
+                fMain.lstFileTypes.Items.Item(iSelectedItemIndex) = itemFileType 'edit mode
             Else
-                objListView1ItemTmp.Checked = True
-                fMain.lstFileTypes.Items.Add(objListView1ItemTmp) 'add mode
+                itemFileType.Checked = True
+                fMain.lstFileTypes.Items.Add(itemFileType) 'add mode
             End If
         Else
             ' The dialog is closed after invalid input too, so the entry has to be made again.

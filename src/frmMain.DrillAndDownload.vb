@@ -598,16 +598,16 @@ Partial Public Class frmMain
 	End Sub
 
 	Private Sub lstFileTypes_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles lstFileTypes.KeyDown
-		' While bResizeLog is True, any key press removes the last file type; LostFocus clears the
-		' flag.
-		If bResizeLog = True Then
+		' While bRemoveLastFileType is True, any key press removes the last file type; LostFocus
+		' clears the flag.
+		If bRemoveLastFileType = True Then
 			lstFileTypes.Items(lstFileTypes.Items.Count - 1).Remove()
 			Exit Sub
 		End If
 	End Sub
 
 	Private Sub lstFileTypes_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles lstFileTypes.LostFocus
-		bResizeLog = False
+		bRemoveLastFileType = False
 	End Sub
 
 	Private Sub conmnuFilesType_Popup(ByVal sender As Object, ByVal e As System.EventArgs) Handles conmnuFilesType.Popup

@@ -8,7 +8,7 @@ Imports Snootch.commonfunctions
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
 
-    Dim bResizeLog As Boolean = False
+    Dim bRemoveLastFileType As Boolean = False
     Dim iLogListHeight As Integer = 20
 
 #Region " Global Vars "

@@ -29,12 +29,12 @@ Partial Public Class frmMain
         ' the current combo contents.
         If fWebAddress Is Nothing Then fWebAddress = New frmWebAddress
         fWebAddress.lstWebAddress.Items.Clear()
-        Dim objListView1ItemTmp As ListViewItem, sCurrentItem As String
+        Dim lvItemAddress As ListViewItem, sCurrentItem As String
         For Each sCurrentItem In cmbWebAdress.Items
             Dim iBracket As Integer = InStr(sCurrentItem & " [", " [")
-            objListView1ItemTmp = New ListViewItem(sCurrentItem.Substring(0, iBracket - 1))
-            objListView1ItemTmp.SubItems.Add(Mid(sCurrentItem, iBracket + 1))
-            fWebAddress.lstWebAddress.Items.Add(objListView1ItemTmp)
+            lvItemAddress = New ListViewItem(sCurrentItem.Substring(0, iBracket - 1))
+            lvItemAddress.SubItems.Add(Mid(sCurrentItem, iBracket + 1))
+            fWebAddress.lstWebAddress.Items.Add(lvItemAddress)
         Next sCurrentItem
         fWebAddress.Icon = Me.Icon
         fWebAddress.ShowDialog()
