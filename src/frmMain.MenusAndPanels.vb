@@ -390,11 +390,7 @@ Partial Public Class frmMain
         OpenFile.CheckPathExists = True
         OpenFile.FilterIndex = 0
 
-        Dim result As DialogResult
-
-        result = OpenFile.ShowDialog()
-
-        If result = DialogResult.OK Then
+        If OpenFile.ShowDialog() = DialogResult.OK Then
             'OK Pressed, check file
             If IO.File.Exists(OpenFile.FileName) Then
                 txtMoviePlayerPath.Text = OpenFile.FileName
@@ -521,11 +517,7 @@ Partial Public Class frmMain
         OpenFile.CheckPathExists = True
         OpenFile.FilterIndex = 0
 
-        Dim result As DialogResult
-
-        result = OpenFile.ShowDialog()
-
-        If result = DialogResult.OK Then
+        If OpenFile.ShowDialog() = DialogResult.OK Then
             'OK Pressed, check file
             If IO.File.Exists(OpenFile.FileName) Then
                 txtExternalPicturesViewerPath.Text = OpenFile.FileName

@@ -1405,7 +1405,7 @@ Module mBrain
                 .btnTitlesColor.BackColor = Color.FromArgb(CInt(reg.GetValue("TitlesBackgroundColor", Color.Gainsboro.ToArgb)))
                 .btnSplittersColor.BackColor = Color.FromArgb(CInt(reg.GetValue("SplittersBackgroundColor", Color.Gainsboro.ToArgb)))
                 .rdbtnTitleImage.Checked = CBool(reg.GetValue("rdbtnTitleImage", False))
-                If .rdbtnTitleImage.Checked = False Then .rdbtnTitlesColor.Checked = True : UpdateTitlesColor(Color.FromArgb((CInt(reg.GetValue("TitlesBackgroundColor", Color.Gainsboro.ToArgb)))))
+                If .rdbtnTitleImage.Checked = False Then .rdbtnTitlesColor.Checked = True : UpdateTitlesColor(Color.FromArgb(CInt(reg.GetValue("TitlesBackgroundColor", Color.Gainsboro.ToArgb))))
                 UpdateSplittersColor(.btnSplittersColor.BackColor)
                 .numThreadsTimeout.Text = CStr(reg.GetValue("Threads_Timeout", 30))
                 .lstLog.Height = CInt(reg.GetValue("Log_Height", 20))
@@ -1770,7 +1770,7 @@ Module mBrain
                 ' cannot be deleted or overwritten while the preview holds it.
                 img = Image.FromFile(sFilename)
                 ' The size is bytes divided by 1000, so 2048 bytes shows as 2.048Kb.
-                frmTemp.stpanFileInfo.Text = "File: " & finfo.FullName & "  Size: " & CStr(finfo.Length / 1000) & "Kb  Dimention: " & img.Width & "x" & img.Height & "  Downloaded date: " & CDate(finfo.LastWriteTime)
+                frmTemp.stpanFileInfo.Text = "File: " & finfo.FullName & "  Size: " & finfo.Length / 1000 & "Kb  Dimention: " & img.Width & "x" & img.Height & "  Downloaded date: " & finfo.LastWriteTime
                 frmTemp.picPreview.Image = img
                 frmTemp.ShowDialog()
                 frmTemp.Dispose()
