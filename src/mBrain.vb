@@ -8,7 +8,7 @@ Module mBrain
     ''' <summary>
     ''' Hand-off to DoTextDrill, which runs on its own thread.
     ''' </summary>
-    Dim sDillTextBody, sDillTextLink As String
+    Dim sDrillTextBody, sDrillTextLink As String
     ''' <summary>
     ''' Caps both the log list and the collected HTML list.
     ''' </summary>
@@ -692,8 +692,8 @@ Module mBrain
     ''' </summary>
     Public Sub DrillText(ByVal sHTMLText As String, ByVal iLayer As Integer, ByVal sHTMLLink As String)
 
-        sDillTextBody = sHTMLText
-        sDillTextLink = sHTMLLink
+        sDrillTextBody = sHTMLText
+        sDrillTextLink = sHTMLLink
 
         ' Only one text drill runs at a time; one still running is aborted before the new thread
         ' starts.
@@ -718,10 +718,10 @@ Module mBrain
 
             Dim sHTMLText, sHTML, x, aTemp As String
 
-            sHTMLText = sDillTextBody
-            sHTML = sDillTextBody
+            sHTMLText = sDrillTextBody
+            sHTML = sDrillTextBody
 
-            MSGLOG("[TextDrill] - Drilling " & sDillTextLink & "...")
+            MSGLOG("[TextDrill] - Drilling " & sDrillTextLink & "...")
 
             Dim lnDrillHTMLs As Integer
 
@@ -771,7 +771,7 @@ Module mBrain
                         If InStr(LCase(sHTMLText).Substring(0, InStr(sHTMLText, Chr(34))), aTemp.Substring(1)) Then x = sHTMLText.Substring(0, InStr(LCase(sHTMLText).Substring(0, InStr(sHTMLText, Chr(34))), aTemp.Substring(1)) - 1) & aTemp.Substring(1) : Exit For
                     Next aTemp
                     If x <> "" Then
-                        AddItem(x, sDillTextLink)
+                        AddItem(x, sDrillTextLink)
                         If fMain.chkStatistics.Checked = True Then cDrillingStat.iMethodsHits(5) += 1
                     End If
                     sHTMLText = sHTMLText.Substring(1)
@@ -813,7 +813,7 @@ Module mBrain
                         End If
 
                         If x <> "" Then
-                            AddItem(x, sDillTextLink)
+                            AddItem(x, sDrillTextLink)
                             If fMain.chkStatistics.Checked = True Then cDrillingStat.iMethodsHits(5) += 1
                         End If
                     End If
@@ -843,7 +843,7 @@ Module mBrain
                     End If
 
                     If x <> "" Then
-                        AddItem(x, sDillTextLink)
+                        AddItem(x, sDrillTextLink)
                         If fMain.chkStatistics.Checked = True Then cDrillingStat.iMethodsHits(5) += 1
                     End If
                     sHTMLText = sHTMLText.Substring(1)
