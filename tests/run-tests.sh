@@ -18,5 +18,6 @@ MONO_IOMAP=all timeout 900 xvfb-run -a -s "-screen 0 1280x1024x24" mono xunit.co
 passed=$(grep -o '<assembly [^>]*' results.xml | grep -o ' passed="[0-9]*"' | grep -o '[0-9]*')
 failed=$(grep -o '<assembly [^>]*' results.xml | grep -o ' failed="[0-9]*"' | grep -o '[0-9]*')
 errors=$(grep -o '<assembly [^>]*' results.xml | grep -o ' errors="[0-9]*"' | grep -o '[0-9]*')
+grep -A 12 'result="Fail"' results.xml | cut -c 1-400 || true
 echo "$passed passed, $((failed + errors)) failed"
 [ "$((failed + errors))" -eq 0 ] && [ "$passed" -gt 0 ]
