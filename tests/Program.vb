@@ -97,17 +97,19 @@ Public Module Program
     End Function
 
     ''' <summary>
-    ''' Types an answer into the open InputBox and presses OK, or the button given.
+    ''' Types an answer into the open InputBox and presses OK, or Cancel, as a user would. An
+    ''' InputBox that names no such buttons is answered through its DialogResult.
     ''' </summary>
     Public Sub TypeAnswer(ByVal sText As String, Optional ByVal result As DialogResult = DialogResult.OK)
         Dim box As Form = Nothing
         WaitFor(Function()
-                    box = UI(Function() Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.GetType Is GetType(Form) AndAlso f.Visible AndAlso f.Controls.OfType(Of TextBox).Any()))
+                    box = UI(Function() Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.GetType.Assembly IsNot GetType(frmMain).Assembly AndAlso f.Visible AndAlso f.Controls.OfType(Of TextBox).Any(Function(t) Not t.ReadOnly)))
                     Return box IsNot Nothing
                 End Function)
         UI(Sub()
-               box.Controls.OfType(Of TextBox).First().Text = sText
-               box.DialogResult = result
+               box.Controls.OfType(Of TextBox).First(Function(t) Not t.ReadOnly).Text = sText
+               Dim button As IButtonControl = If(result = DialogResult.OK, box.AcceptButton, box.CancelButton)
+               If button Is Nothing Then box.DialogResult = result Else button.PerformClick()
            End Sub)
     End Sub
 
