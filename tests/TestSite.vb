@@ -58,6 +58,8 @@ Public Class TestSite
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        ' Under Mono only Stop ends IsListening; after Close alone the serving loop would spin.
+        listener.Stop()
         listener.Close()
     End Sub
 End Class
