@@ -1338,9 +1338,10 @@ Module mBrain
         Dim reg, regLoad As Microsoft.Win32.RegistryKey
         Dim sActiveMethods As String, Temp() As String
 
-        ' This starts while the main window opens. It waits until the window has loaded, since Mono
-        ' scales the window's size as it loads, after its handle exists.
-        Do Until fMain.IsHandleCreated AndAlso Application.OpenForms.Count > 0
+        ' This starts on T2 while the main window opens. It waits until the window has loaded, since
+        ' Mono scales the window's size as it loads, and Mono records the window's thread only after
+        ' Load: until then InvokeRequired reads False on T2 too.
+        Do Until fMain.InvokeRequired OrElse Threading.Thread.CurrentThread IsNot T2
             Threading.Thread.Sleep(10)
         Loop
         If fMain.InvokeRequired Then OnUIThread(AddressOf LoadSettings) : Exit Sub

@@ -16,6 +16,13 @@ Public Module Program
         uiThread.SetApartmentState(ApartmentState.STA)
         uiThread.IsBackground = True
         uiThread.Start()
+        WaitForStart()
+    End Sub
+
+    ''' <summary>
+    ''' Waits until the main window is open and LoadSettings, which main starts on T2, has ended.
+    ''' </summary>
+    Public Sub WaitForStart()
         WaitFor(Function() Application.OpenForms.OfType(Of frmMain).Any(Function(f) f.IsHandleCreated AndAlso f.Visible), 30000)
         ' LoadSettings runs on T2 while the window opens.
         WaitFor(Function() UI(Function() T2 Is Nothing OrElse Not T2.IsAlive))

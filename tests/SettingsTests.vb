@@ -25,7 +25,7 @@ Public Class SettingsTests
 
         Assert.Contains("path=/tmp/snootch-saved", settings)
         Assert.Contains("layers=3", settings)
-        Assert.Contains("width=900", settings)
+        Assert.Contains("size=900x640", settings)
         Assert.Contains("methods=TrueTrueFalseTrueTrue", settings)
         Assert.Contains("types=*.mp3|Music|7|True", settings)
         Assert.Contains("addresses=http://a.example/ [Last accessed: 1/1/2026];http://b.example/ [Last accessed: 2/1/2026]", settings)
